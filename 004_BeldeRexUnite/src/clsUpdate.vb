@@ -1,0 +1,91 @@
+Public Class clsUpdate
+
+#Region "Declaraties, Eventhandlers, Events"
+
+
+#Region "Constanten"
+    Private Const _mM As String = "http://updates.example/"
+    Private Const _c As String = _mM & "downloads/controle.php?app=unite"
+    Private Const _d As String = _mM & "unite"
+#End Region
+
+#Region "Member variabelen"
+    Private _pad As String
+    Private trd As Threading.Thread
+    Private _hv As String
+    Private _ops As Boolean  'wanneer ControleerNu voor de eerste keer wordt uitgevoerd
+#End Region
+
+#Region "Eventhandlers"
+    Public Delegate Sub NieuweVersieEventHandler(ByVal sender As Object, ByVal e As NieuweVersieEventArgs)
+    Public Delegate Sub GeenNieuweVersieEventHandler(ByVal sender As Object, ByVal e As EventArgs)
+#End Region
+
+#Region "Events"
+    Public Event NieuweVersie As NieuweVersieEventHandler
+    Public Event GeenNieuweVersie As GeenNieuweVersieEventHandler
+#End Region
+
+#Region "NieuweVersieEventArgs"
+    Public Class NieuweVersieEventArgs
+        Inherits EventArgs
+        Private _v As String
+        Public ReadOnly Property Versie()
+            Get
+                Return _v
+            End Get
+        End Property
+        Public Sub New(ByVal Versie As String)
+            _v = Versie
+        End Sub
+    End Class
+#End Region
+#End Region
+
+#Region "Constructors"
+    'Constructor
+    Public Sub New(ByVal AppPad As String, ByVal Huidig As String)
+        _pad = AppPad
+        _hv = Huidig
+    End Sub
+#End Region
+
+
+    Public Sub ControleerNu(Optional ByVal opstart As Boolean = False)
+        _ops = opstart
+        trd = New Threading.Thread(AddressOf Controleer)
+        trd.Start()
+    End Sub
+
+#Region "Member functies en Subs"
+    Public ReadOnly Property DownloadURL() As String
+        Get
+            Return _d
+        End Get
+    End Property
+#End Region
+
+#Region "Geïmplementeerde functies en Subs"
+#Region "Private functies"
+
+    Private Sub Controleer()
+        Dim wc As New Net.WebClient
+        Dim l As Integer = FreeFile()
+        wc.DownloadFile(_c, _pad & "\tmp.mse")
+        FileOpen(l, _pad & "\tmp.mse", OpenMode.Input, OpenAccess.Read)
+        Dim v As String
+        v = LineInput(l)
+        FileClose(l)
+        IO.File.Delete(_pad & "\tmp.mse")
+
+        If _hv < v Then
+            RaiseEvent NieuweVersie(Me, New NieuweVersieEventArgs(v))
+        ElseIf Not _ops Then
+            RaiseEvent GeenNieuweVersie(Me, New EventArgs)
+        End If
+    End Sub
+
+#End Region
+#End Region
+
+End Class

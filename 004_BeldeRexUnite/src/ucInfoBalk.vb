@@ -1,0 +1,30 @@
+Public Class ucInfoBalk
+
+#Region "Events"
+    Private Sub pcbInfo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pcbInfo.Click
+        Me.Visible = False
+    End Sub
+
+    Private Sub lblInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lblInfo.MouseDown
+        ' Only the middle button dismisses the bar; left and right clicks on the message do
+        ' nothing.
+        If e.Button = MouseButtons.Middle Then
+            Me.Visible = False
+        End If
+    End Sub
+#End Region
+
+#Region "Methods"
+    Public Sub zetInfo(ByVal info As String, ByVal tekstkleur As Color, ByVal achtergrond As Color, Optional ByVal Sluitknop As Boolean = True)
+        Me.lblInfo.Text = info
+        Me.lblInfo.ForeColor = tekstkleur
+        Me.BackColor = achtergrond
+        ' The close icon is only ever hidden here, never shown again, so it stays hidden after any
+        ' later call.
+        If Sluitknop = False Then
+            Me.pcbInfo.Visible = False
+        End If
+    End Sub
+#End Region
+
+End Class
