@@ -126,14 +126,14 @@ Public Class LinksPlugin
     Private Sub LaadInstellingen()
 
         Dim mision As New klsSReg
-        sort = CBool(mision.InstellingOpenen(regtypes.HKLM, regr, "sort", "True"))
+        sort = CBool(mision.InstellingOpenen(regtypes.LocalMachine, regr, "sort", "True"))
 
     End Sub
 
     Private Sub InstellingenOpslaan()
 
         Dim mision As New klsSReg
-        mision.InstellingOpslaan(regtypes.HKLM, regr, "sort", CStr(sort))
+        mision.InstellingOpslaan(regtypes.LocalMachine, regr, "sort", CStr(sort))
 
     End Sub
 

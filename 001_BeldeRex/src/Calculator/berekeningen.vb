@@ -120,6 +120,8 @@ Public NotInheritable Class berekeningen
                 bw = "-"
             Case bewerkingen.Keer
                 bw = "*"
+            Case bewerkingen.Delen
+                bw = "/"
             Case bewerkingen.Wortel
                 bw = "Wortel"
             Case bewerkingen.Macht

@@ -214,7 +214,7 @@ Namespace Controls
                 End If
                 ' Cuts off the last path segment. "C:\Data\Foto" becomes "C:\Data\", and "C:\Data"
                 ' becomes "C:\".
-                Dim op As String = Microsoft.VisualBasic.Left(_pad, InStrRev(_pad, "\") - 1) + "\"
+                Dim op As String = Microsoft.VisualBasic.Left(_pad, Math.Max(InStrRev(_pad, "\"), InStrRev(_pad, "/")) - 1) + "\"
                 openmap(op)
             Catch ex As Exception
                 If ex.Message = "Hoofdmap" Then
@@ -332,9 +332,9 @@ Namespace Controls
                 End If
                 ik = Directory.GetDirectories(pad)
                 For i = 0 To UBound(ik)
-                    ' Keeps only the part after the last backslash. For example "C:\Data\Foto"
-                    ' becomes "Foto".
-                    lv.Items.Add(Microsoft.VisualBasic.Right(ik(i), ik(i).Length - InStrRev(ik(i), "\")), 0)
+                    ' Keeps only the part after the last backslash or slash. For example
+                    ' "C:\Data\Foto" becomes "Foto".
+                    lv.Items.Add(Microsoft.VisualBasic.Right(ik(i), ik(i).Length - Math.Max(InStrRev(ik(i), "\"), InStrRev(ik(i), "/"))), 0)
                 Next
             Catch ex As Exception
                 Throw ex
@@ -352,7 +352,7 @@ Namespace Controls
                     End If
                     ' Every file adds its own icon, so the index of the newest image belongs to
                     ' this item.
-                    lv.Items.Add(Microsoft.VisualBasic.Right(ik(i), ik(i).Length - InStrRev(ik(i), "\")), _icoontjes.Images.Count - 1)
+                    lv.Items.Add(Microsoft.VisualBasic.Right(ik(i), ik(i).Length - Math.Max(InStrRev(ik(i), "\"), InStrRev(ik(i), "/"))), _icoontjes.Images.Count - 1)
                 Next
             Catch ex As Exception
                 Throw ex

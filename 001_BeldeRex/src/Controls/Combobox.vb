@@ -15,9 +15,9 @@ Public Class Combobox
     Dim _best As String = ""
     Dim _ziurl As Boolean = False
 
-    <ComponentModel.Category("Bestanden")> _
-    <ComponentModel.DefaultValue("")> _
-    <ComponentModel.Description("Geef aan welk bestand je wilt gebruiken")> _
+    <System.ComponentModel.Category("Bestanden")> _
+    <System.ComponentModel.DefaultValue("")> _
+    <System.ComponentModel.Description("Geef aan welk bestand je wilt gebruiken")> _
     Property Bestand() As String
         Get
             Return _best
@@ -34,9 +34,9 @@ Public Class Combobox
         End Set
     End Property
 
-    <ComponentModel.Category("Behavior")> _
-    <ComponentModel.DefaultValue(False)> _
-    <ComponentModel.Description("Zoek in de URLs die in de auto-aanvullen staan.")> _
+    <System.ComponentModel.Category("Behavior")> _
+    <System.ComponentModel.DefaultValue(False)> _
+    <System.ComponentModel.Description("Zoek in de URLs die in de auto-aanvullen staan.")> _
     Public Property ZoekInUrls() As Boolean
         Get
             Return _ziurl
@@ -46,9 +46,9 @@ Public Class Combobox
         End Set
     End Property
 
-    <ComponentModel.Category("Behavior")> _
-    <ComponentModel.Browsable(False)> _
-    <ComponentModel.Description("Kan er naar de control geplakt worden.")> _
+    <System.ComponentModel.Category("Behavior")> _
+    <System.ComponentModel.Browsable(False)> _
+    <System.ComponentModel.Description("Kan er naar de control geplakt worden.")> _
     Public ReadOnly Property KanPlakken() As Boolean
         Get
             Dim iets As String = Clipboard.GetDataObject.GetData(DataFormats.Text, False)
