@@ -44,7 +44,7 @@ Public Class FrmInstel
 
     Private Sub knpWis_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles knpWis.Click
         If MessageBox.Show(tl.Waarde("wru"), prog, MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
-            Dim b As String = get_bestand(onderdeel.geschiedenis)
+            Dim b As String = bestand(onderdeel.geschiedenis)
             ' File.Delete does not throw when the history file is absent.
             IO.File.Delete(b)
         End If

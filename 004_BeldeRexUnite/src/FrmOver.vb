@@ -1,7 +1,7 @@
 Imports BeldeRex
 Imports BeldeRex.Systeem
 Public Class FrmOver
-    Dim tl As Taal.CLSTaal = BeldeRex.Systeem.tl
+    Dim tl As Taal.CLSTaal = Systeem.tl
 
     Private Sub FrmOver_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Only this exact path omits the tl.Waarde("vd") line; any other Systeem.tbest value adds

@@ -1,7 +1,6 @@
 Imports System.IO, System.Xml
 Imports System.Runtime.InteropServices
 Imports System.ComponentModel
-Imports AxSHDocVw.AxWebBrowser
 Imports BeldeRex.Web, BeldeRex.Unite
 Imports BeldeRex.Unite.Plugin
 Imports BeldeRex.Controls
@@ -22,7 +21,7 @@ Public Class FrmUnite
 
         ' cmbURL exists only after InitializeComponent, so the history file is assigned here and
         ' not earlier.
-        cmbURL.Bestand = Systeem.get_bestand(Systeem.onderdeel.geschiedenis)
+        cmbURL.Bestand = Systeem.bestand(Systeem.onderdeel.geschiedenis)
 
         'Add any initialization after the InitializeComponent() call
 
@@ -342,7 +341,7 @@ Public Class FrmUnite
         Dim f As New FrmInstel
         f.zetTaal()
         If f.ShowDialog = DialogResult.OK Then
-            cmbURL.Bestand = get_bestand(onderdeel.geschiedenis)
+            cmbURL.Bestand = bestand(onderdeel.geschiedenis)
             If Not ucF Is Nothing Then ucF.inlezen()
             cmbURL.BestandOpenen()
             ZoekBalk()

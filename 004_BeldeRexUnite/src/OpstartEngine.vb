@@ -68,9 +68,9 @@ Public Class OpstartEngine
                 Case "/instal"
                     Systeem.reg.InstalleerNF("BeldeRex", "Unite.RENVOBEX", Application.ExecutablePath)
                     If tls = "" Then
-                        Systeem.reg.InstellingOpslaan(Register.regtypes.ClCU, Systeem.mseun, "tl", "Nederlands")
+                        Systeem.reg.InstellingOpslaan(Register.regtypes.CurrentUser, Systeem.mseun, "tl", "Nederlands")
                     Else
-                        Systeem.reg.InstellingOpslaan(Register.regtypes.ClCU, Systeem.mseun, "tl", tls)
+                        Systeem.reg.InstellingOpslaan(Register.regtypes.CurrentUser, Systeem.mseun, "tl", tls)
                     End If
                     Return True
                 Case "/lite"
@@ -88,9 +88,9 @@ Public Class OpstartEngine
                         ' Each step of the removal may fail without stopping startup from ending.
                         ' The folder is only deleted when it is left empty.
                         Dim appdata As String = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\IxriTra"
-                        Systeem.reg.type = Register.regtypes.ClCU
+                        Systeem.reg.type = Register.regtypes.CurrentUser
                         Systeem.reg.WisInstelling(Systeem.mseun, "", "", False)
-                        Systeem.reg.type = Register.regtypes.ClLM
+                        Systeem.reg.type = Register.regtypes.LocalMachine
                         Systeem.reg.WisInstelling("SOFTWARE\BeldeRex\Geïnstalleerd", "", "Unite.RENVOBEX", False)
                         If IO.File.Exists(appdata & "\popup.renvobex") Then
                             IO.File.Delete(appdata & "\popup.renvobex")

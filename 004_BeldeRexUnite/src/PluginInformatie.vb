@@ -6,6 +6,14 @@ Imports System.Reflection
 ''' </summary>
 Public Class clPluginLader
     Public Event NieuweUrl(ByVal sender As Object, ByVal e As OpenURLEventArgs)
+    ''' <summary>
+    ''' The start types of PluginInformatie.StartType, in the order of the start-mode combo.
+    ''' </summary>
+    Public Enum startMode
+        handmatig
+        automatisch
+        uitgesloten
+    End Enum
     WithEvents tl As BeldeRex.Taal.CLSTaal
     Dim Plugins As New System.Collections.ArrayList
     ''' <summary>

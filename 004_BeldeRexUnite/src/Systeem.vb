@@ -90,14 +90,14 @@ Module Systeem
         If lite Then
             clite.Exporteer(AppPad() & "\ixritra.cfg")
         Else
-            reg.type = Register.regtypes.ClCU
-            reg.InstellingOpslaan(renvoBexUn, "website", thuis)
-            reg.InstellingOpslaan(renvoBexUn, "pb", CStr(pb))
-            reg.InstellingOpslaan(renvoBexUn, "nwb", CStr(_nwb))
-            reg.InstellingOpslaan(renvoBexUn, "zbv", CStr(_zbv))
-            reg.InstellingOpslaan(renvoBexUn, "tl", taal)
-            reg.InstellingOpslaan(renvoBexUn, "ofi", CStr(OFI))
-            reg.InstellingOpslaan(renvoBexUn, "tbs", CStr(tbs))
+            reg.type = Register.regtypes.CurrentUser
+            reg.InstellingOpslaan(mseun, "website", thuis)
+            reg.InstellingOpslaan(mseun, "pb", CStr(pb))
+            reg.InstellingOpslaan(mseun, "nwb", CStr(_nwb))
+            reg.InstellingOpslaan(mseun, "zbv", CStr(_zbv))
+            reg.InstellingOpslaan(mseun, "tl", taal)
+            reg.InstellingOpslaan(mseun, "ofi", CStr(OFI))
+            reg.InstellingOpslaan(mseun, "tbs", CStr(tbs))
             reg.InstellingOpslaan(mseun, "gpl", CStr(gpl))
             reg.InstellingOpslaan(mseun, "gupd", CStr(gupd))
         End If
@@ -110,7 +110,7 @@ Module Systeem
             lite = True
             clite.Importeer(AppPad() & "\ixritra.cfg")
         Else
-            reg.type = Register.regtypes.ClCU
+            reg.type = Register.regtypes.CurrentUser
             thuis = reg.InstellingOpenen(mseun, "website", CStr(msew))
             pb = reg.InstellingOpenen(mseun, "pb", "True")
             _nwb = reg.InstellingOpenen(mseun, "nwb", "False")

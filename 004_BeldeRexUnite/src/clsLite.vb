@@ -56,9 +56,9 @@ Public Class clsLite
                 If IO.File.Exists(fav) Then IO.File.Move(fav, fah)
                 IO.Directory.Delete(trg, True)
                 Try
-                    reg.type = Register.regtypes.HKCU
+                    reg.type = Register.regtypes.CurrentUser
                     reg.WisInstelling(mseun, "", "", False)
-                    reg.type = Register.regtypes.HKLM
+                    reg.type = Register.regtypes.LocalMachine
                     reg.WisInstelling("SOFTWARE\BeldeRex\Geïnstalleerd", "", "Unite.MSE", False)
                 Catch
                 End Try
