@@ -1,0 +1,99 @@
+Imports System.Threading
+Imports BeldeRex.Unite
+Imports Xunit
+
+''' <summary>
+''' Builds the program's main window as OpstartEngine.main does, and answers its dialogs.
+''' </summary>
+Module Programma
+    Function OpenVenster(Optional ByVal url As String = "") As FrmUnite
+        Systeem.Laadregister()
+        Systeem.gupd = False
+        Systeem.tbest = "talen\" & Systeem.taal & ".csv"
+        Systeem.tl = New BeldeRex.Taal.CLSTaal(Systeem.tbest, Systeem.AppPad())
+        Dim venster As New FrmUnite
+        venster.ZetTaal()
+        venster.zoekbalk()
+        If url = "" Then venster.nieuweBrowser() Else venster.nieuweBrowser(url)
+        venster.Show()
+        Geladen(venster)
+        Return venster
+    End Function
+
+    ''' <summary>
+    ''' Runs the message loop until the condition holds, 20 seconds at most.
+    ''' </summary>
+    Sub Wacht(ByVal conditie As Func(Of Boolean))
+        Dim einde As Date = Date.Now.AddSeconds(20)
+        Do Until conditie() OrElse Date.Now > einde
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+        Assert.True(conditie(), "Timed out")
+    End Sub
+
+    Function Browser(ByVal venster As FrmUnite, Optional ByVal index As Integer = -1) As UCWB
+        Dim tab As TabPage = If(index < 0, venster.tcBrowser.SelectedTab, venster.tcBrowser.TabPages(index))
+        Return CType(tab.Controls(0), UCWB)
+    End Function
+
+    ''' <summary>
+    ''' Waits until every tab has loaded its page.
+    ''' </summary>
+    Sub Geladen(ByVal venster As FrmUnite)
+        Wacht(Function() venster.tcBrowser.TabPages.Cast(Of TabPage).All(Function(t) CType(t.Controls(0), UCWB).axw.LocationURL <> "" AndAlso Not CType(t.Controls(0), UCWB).axw.Busy))
+        For i As Integer = 1 To 10
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Navigates the current tab as the address bar's Go button does, and waits for the page.
+    ''' </summary>
+    Sub Ga(ByVal venster As FrmUnite, ByVal adres As String)
+        Dim voor As String = Browser(venster).axw.LocationURL
+        venster.cmbURL.Text = adres
+        venster.knpGa.PerformClick()
+        Wacht(Function() Browser(venster).axw.LocationURL <> voor AndAlso Not Browser(venster).axw.Busy)
+        Geladen(venster)
+    End Sub
+
+    ''' <summary>
+    ''' Once a form whose type is named naam opens (MessageBoxForm for a message box), actie gets
+    ''' it; the texts of the message boxes answered are added to meldingen.
+    ''' </summary>
+    Sub Beantwoord(ByVal naam As String, ByVal actie As Action(Of Form))
+        Dim klok As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler klok.Tick, Sub()
+                                  For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                      If f.GetType().Name = naam AndAlso f.Visible Then
+                                          klok.Stop()
+                                          actie(f)
+                                          Exit For
+                                      End If
+                                  Next
+                              End Sub
+        klok.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Answers the next message box with the button whose text is knop, and gives back its text.
+    ''' </summary>
+    Function Bericht(ByVal knop As String) As Func(Of String)
+        Dim tekst As String = Nothing
+        Beantwoord("MessageBoxForm", Sub(f)
+                                         tekst = String.Join(" ", Alle(f).OfType(Of Label).Select(Function(l) l.Text).Concat({f.Text}))
+                                         Klik(f, knop)
+                                     End Sub)
+        Return Function() tekst
+    End Function
+
+    Function Alle(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
+    End Function
+
+    Sub Klik(ByVal f As Form, ByVal tekst As String)
+        Alle(f).OfType(Of System.Windows.Forms.Button).First(Function(b) b.Text.Replace("&", "") = tekst).PerformClick()
+    End Sub
+End Module
