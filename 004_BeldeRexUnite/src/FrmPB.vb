@@ -24,7 +24,7 @@ Public Class FrmPB
         FileOpen(1, Systeem.bestand(Systeem.onderdeel.popups), OpenMode.Output)
         For i As Integer = 0 To popup.Length - 1
             With popup(i)
-                If Not .Equals("") Then
+                If popup(i) <> "" Then
                     PrintLine(1, popup(i))
                 End If
             End With

@@ -254,9 +254,12 @@ Public Class FavIcon
         objRequest.Timeout = 15000
 
         objResponse = objRequest.GetResponse()
-        reader = objResponse.GetResponseStream()
-        ' Image.FromStream needs its stream to stay open for as long as the image is used. Failed
+        reader = New System.IO.MemoryStream
+        objResponse.GetResponseStream().CopyTo(reader)
+        ' Closing the response frees its connection. Image.FromStream needs its stream to stay
+        ' open for as long as the image is used, so it reads from the copy in memory. Failed
         ' requests and non-image data throw here or in GetResponse.
+        objResponse.Close()
         oneImage = Image.FromStream(reader)
         Return oneImage
     End Function

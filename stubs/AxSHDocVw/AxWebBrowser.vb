@@ -179,6 +179,7 @@ Namespace AxSHDocVw
                                               html = Ophalen(adres)
                                           Catch ex As WebException When TypeOf ex.Response Is HttpWebResponse
                                               code = CInt(CType(ex.Response, HttpWebResponse).StatusCode)
+                                              ex.Response.Close()
                                           Catch ex As Exception
                                               code = GeenAntwoord
                                           End Try

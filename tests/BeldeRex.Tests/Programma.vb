@@ -29,6 +29,16 @@ Module Programma
             Application.DoEvents()
             Thread.Sleep(10)
         Loop
+        If Not conditie() Then
+            For Each f As Form In Application.OpenForms
+                Console.WriteLine("DEBUG form " & f.GetType().Name & " " & f.Text)
+                If TypeOf f Is FrmUnite Then
+                    For Each t As TabPage In CType(f, FrmUnite).tcBrowser.TabPages
+                        Console.WriteLine("DEBUG tab " & t.Text & " " & CType(t.Controls(0), UCWB).axw.LocationURL & " busy " & CType(t.Controls(0), UCWB).axw.Busy)
+                    Next
+                End If
+            Next
+        End If
         Assert.True(conditie(), "Timed out")
     End Sub
 
@@ -57,6 +67,19 @@ Module Programma
         venster.knpGa.PerformClick()
         Wacht(Function() Browser(venster).axw.LocationURL <> voor AndAlso Not Browser(venster).axw.Busy)
         Geladen(venster)
+    End Sub
+
+    ''' <summary>
+    ''' Types a browser command into the address bar and sends it with Go.
+    ''' </summary>
+    Sub Commando(ByVal venster As FrmUnite, ByVal commando As String)
+        venster.cmbURL.Text = commando
+        venster.knpGa.PerformClick()
+        Dim einde As Date = Date.Now.AddMilliseconds(300)
+        Do Until Date.Now > einde
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
     End Sub
 
     ''' <summary>

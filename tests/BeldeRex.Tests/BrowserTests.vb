@@ -1,0 +1,286 @@
+Imports System.IO
+Imports BeldeRex.Unite
+Imports Xunit
+
+Public Class BrowserTests
+    <Fact>
+    Sub AdresbalkLaadtEnOnthoudtAdressen()
+        Dim venster As FrmUnite = OpenVenster()
+        Ga(venster, "www.unite-browser.example")
+        Ga(venster, "http://forum.unite-browser.example/")
+        Ga(venster, "www.unite-browser.example")
+        Assert.Equal("BeldeRex Unite", venster.tcBrowser.SelectedTab.Text)
+        Assert.Equal(1, venster.cmbURL.Items.Cast(Of String).Count(Function(a) a = "http://www.unite-browser.example"))
+        Assert.Contains("http://forum.unite-browser.example/", File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.geschiedenis)))
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub ZoektMetDeGekozenMachine()
+        Dim venster As FrmUnite = OpenVenster()
+        Assert.Equal("Google", venster.txtZoek.Text)
+        Assert.False(venster.knpZoek.Enabled)
+        venster.txtZoek.ForeColor = SystemColors.ControlText
+        venster.txtZoek.Text = "appel taart"
+        Assert.True(venster.knpZoek.Enabled)
+        venster.mnYahoo.PerformClick()
+        Wacht(Function() Browser(venster).axw.LocationURL.StartsWith("http://search.yahoo.com/search?p=appel+taart"))
+        Geladen(venster)
+        Assert.True(venster.mnYahoo.Checked)
+        Assert.False(venster.mnZGoogle.Checked)
+        Assert.Equal("Results for appel taart", venster.tcBrowser.SelectedTab.Text)
+        venster.txtZoek.Text = ""
+        Assert.False(venster.knpZoek.Enabled)
+        Ga(venster, "tweakers:mono")
+        Assert.Equal("http://www.tweakers.net/meuktracker?Query=mono", Browser(venster).axw.LocationURL)
+        Assert.Equal("mono", venster.txtZoek.Text)
+        venster.txtZoek.Text = ""
+        venster.ActiveControl = venster.txtZoek
+        venster.ActiveControl = venster.cmbURL
+        Assert.Equal("Yahoo", venster.txtZoek.Text)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub BrowsercommandosInDeAdresbalk()
+        Dim venster As FrmUnite = OpenVenster()
+        Commando(venster, "unite:nieuw")
+        Wacht(Function() venster.tcBrowser.TabCount = 2)
+        Geladen(venster)
+        Commando(venster, "unite:onder")
+        Assert.Equal(TabAlignment.Bottom, venster.tcBrowser.Alignment)
+        Assert.Equal("1", Systeem.reg.InstellingOpenen(BeldeRex.Register.regtypes.CurrentUser, Systeem.mseun, "tbs"))
+        Commando(venster, "unite:top")
+        Assert.Equal(TabAlignment.Top, venster.tcBrowser.Alignment)
+        Commando(venster, "unite:close")
+        Assert.Equal(1, venster.tcBrowser.TabCount)
+        Commando(venster, "unite:sluit")
+        Assert.Equal(1, venster.tcBrowser.TabCount)
+        Commando(venster, "unite:onbekend")
+        Geladen(venster)
+        Assert.Contains("fout_nl.htm?fout=BR001", Browser(venster).axw.LocationURL)
+        Beantwoord("FrmOver", Sub(f) f.Close())
+        Commando(venster, "unite:about")
+        Assert.Empty(Application.OpenForms.OfType(Of FrmOver))
+        Commando(venster, "unite:afsluiten")
+        Assert.True(venster.IsDisposed OrElse Not venster.Visible)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub WerkbalkVorigeVolgendeThuisEnSluiten()
+        Dim venster As FrmUnite = OpenVenster()
+        Assert.False(venster.tbbVorige.Enabled)
+        Ga(venster, "www.unite-browser.example")
+        Assert.True(venster.tbbVorige.Enabled)
+        Assert.False(venster.tbbVolgende.Enabled)
+        KlikKnop(venster.tbIV, venster.tbbVorige)
+        Wacht(Function() Browser(venster).axw.LocationURL = "http://www.homepage.example")
+        Geladen(venster)
+        Assert.True(venster.tbbVolgende.Enabled)
+        KlikKnop(venster.tbIV, venster.tbbVolgende)
+        Wacht(Function() Browser(venster).axw.LocationURL = "http://www.unite-browser.example")
+        Geladen(venster)
+        KlikKnop(venster.tbIV, venster.tbbHerlaad)
+        KlikKnop(venster.tbIV, venster.tbbStop)
+        Geladen(venster)
+        Systeem.thuis = "http://forum.unite-browser.example/"
+        KlikKnop(venster.tbIV, venster.tbbThuis)
+        Wacht(Function() Browser(venster).axw.LocationURL = Systeem.thuis)
+        Assert.False(venster.tbbSluit.Enabled)
+        venster.mnNT.PerformClick()
+        Wacht(Function() venster.tcBrowser.TabCount = 2)
+        Assert.True(venster.tbbSluit.Enabled)
+        KlikKnop(venster.tbIV, venster.tbbSluit)
+        Assert.Equal(1, venster.tcBrowser.TabCount)
+        Assert.False(venster.tbbSluit.Enabled)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub TabbladenOpenenSluitenEnVastzetten()
+        Dim venster As FrmUnite = OpenVenster()
+        venster.mnNT.PerformClick()
+        venster.ctmTNT.PerformClick()
+        MuisOpTab(venster.tcBrowser, 0, MouseButtons.Left, 2)
+        Roep(venster.pnlKnoppen, "OnMouseDown", New MouseEventArgs(MouseButtons.Middle, 1, venster.pnlKnoppen.Width - 5, 5, 0))
+        Assert.Equal(5, venster.tcBrowser.TabCount)
+        Geladen(venster)
+        MuisOpTab(venster.tcBrowser, 4, MouseButtons.Middle)
+        Assert.Equal(4, venster.tcBrowser.TabCount)
+        MuisOpTab(venster.tcBrowser, 3, MouseButtons.Right)
+        Popup(venster.ctmTabs)
+        Assert.True(venster.ctmTST.Enabled)
+        venster.ctmTTV.PerformClick()
+        Popup(venster.ctmTabs)
+        Assert.True(venster.ctmTTV.Checked)
+        Assert.False(venster.ctmTST.Enabled)
+        MuisOpTab(venster.tcBrowser, 3, MouseButtons.Middle)
+        Assert.Equal(4, venster.tcBrowser.TabCount)
+        venster.tcBrowser.SelectedIndex = 3
+        Popup(venster.mnBestand)
+        Assert.False(venster.mnTS.Enabled)
+        MuisOpTab(venster.tcBrowser, 2, MouseButtons.Right)
+        venster.ctmTST.PerformClick()
+        Assert.Equal(3, venster.tcBrowser.TabCount)
+        venster.tcBrowser.SelectedIndex = 0
+        venster.mnTS.PerformClick()
+        Assert.Equal(2, venster.tcBrowser.TabCount)
+        venster.mnOnd.PerformClick()
+        Assert.Equal(TabAlignment.Bottom, venster.tcBrowser.Alignment)
+        Popup(venster.mnTBS)
+        Assert.Equal(5, venster.mnTBS.MenuItems.Count)
+        venster.mnTBS.MenuItems(0).PerformClick()
+        Assert.Equal(TabAlignment.Top, venster.tcBrowser.Alignment)
+        venster.mnTBS.MenuItems(3).PerformClick()
+        Assert.Equal(0, venster.tcBrowser.SelectedIndex)
+        venster.mnTBS.MenuItems(4).PerformClick()
+        Assert.Equal(1, venster.tcBrowser.SelectedIndex)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub TitelsVanVensterEnTabbladen()
+        Dim venster As FrmUnite = OpenVenster()
+        Assert.True(Browser(venster).Tab.ImageIndex > 0)
+        Ga(venster, "http://www.homepage.example/lang.html")
+        Assert.Equal("Een pagina met een heel erg la...", venster.tcBrowser.SelectedTab.Text)
+        Systeem._nwb = True
+        Ga(venster, "about:blank")
+        Assert.Equal("Naamloos", venster.tcBrowser.SelectedTab.Text)
+        Assert.Equal("Naamloos - BeldeRex Unite.RENVOBEX", venster.Text)
+        Assert.Equal(0, Browser(venster).Tab.ImageIndex)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub FoutpaginaVoorEenOntbrekendePagina()
+        Dim venster As FrmUnite = OpenVenster()
+        Ga(venster, "http://www.homepage.example/bestaat-niet")
+        Wacht(Function() Browser(venster).axw.LocationURL.Contains("fout_nl.htm?fout=404"))
+        Geladen(venster)
+        Assert.Equal("Fout", venster.tcBrowser.SelectedTab.Text)
+        Assert.Equal("unite:fout", venster.cmbURL.Text)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub PopupblokkeringEnToegestaneAdressen()
+        Dim venster As FrmUnite = OpenVenster()
+        Systeem.pb = True
+        Ga(venster, "www.popup.example")
+        Assert.Equal(1, venster.tcBrowser.TabCount)
+        Assert.True(venster.infb, "info bar")
+        Assert.Equal(Color.Red, venster.ucInf.BackColor)
+        Assert.NotNull(venster.sbpPopup.Icon)
+        venster.ucInf.ContextMenu.MenuItems(1).PerformClick()
+        Assert.False(venster.infb, "info bar hidden")
+        Dim e = NieuwVenster(Browser(venster).axw)
+        Assert.False(e.cancel, "temporarily allowed")
+        Wacht(Function() venster.tcBrowser.TabCount = 2)
+        venster.tcBrowser.SelectedIndex = 0
+        KlikKnop(venster.tbIV, venster.tbbHerlaad)
+        Wacht(Function() venster.infb)
+        Assert.Equal(2, venster.tcBrowser.TabCount)
+        venster.mnPopupB.PerformClick()
+        Assert.False(Systeem.pb)
+        Assert.Equal("False", Systeem.reg.InstellingOpenen(BeldeRex.Register.regtypes.CurrentUser, Systeem.mseun, "pb"))
+        venster.mnPopupB.PerformClick()
+        Beantwoord("FrmPB", Sub(f)
+                                Dim pb As FrmPB = CType(f, FrmPB)
+                                pb.txtURL.Text = "www.popup.example"
+                                pb.knpTV.PerformClick()
+                                pb.knpTV.PerformClick()
+                                pb.ctmdmn.PerformClick()
+                                Assert.Equal("www.popup.example", pb.txtURL.Text)
+                                pb.knpHuidig.PerformClick()
+                                Assert.Equal("http://www.popup.example", pb.txtURL.Text)
+                                Assert.Equal(1, pb.lbPTV.Items.Cast(Of String).Count(Function(a) a = "http://www.popup.example"))
+                                pb.Close()
+                            End Sub)
+        venster.mnPBInst.PerformClick()
+        Assert.Contains("http://www.popup.example", File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.popups)))
+        KlikKnop(venster.tbIV, venster.tbbHerlaad)
+        Wacht(Function() venster.tcBrowser.TabCount = 3)
+        Beantwoord("FrmPB", Sub(f)
+                                Dim pb As FrmPB = CType(f, FrmPB)
+                                pb.lbPTV.SelectedIndex = pb.lbPTV.Items.IndexOf("http://www.popup.example")
+                                Bericht("Yes")
+                                pb.knpWis.PerformClick()
+                                Wacht(Function() Not pb.lbPTV.Items.Contains("http://www.popup.example"))
+                                pb.Close()
+                            End Sub)
+        venster.mnPBInst.PerformClick()
+        Assert.DoesNotContain("http://www.popup.example", File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.popups)))
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub BeveiligdePaginaToontHetSlot()
+        Dim venster As FrmUnite = OpenVenster()
+        Ga(venster, "https://www.secure.example/")
+        Assert.Equal("Beveiligde pagina", venster.tcBrowser.SelectedTab.Text)
+        Assert.NotNull(venster.sbpBev.Icon)
+        Ga(venster, "http://www.unite-browser.example/")
+        Assert.Null(venster.sbpBev.Icon)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub StatusbalkVoortgangEnWebsite()
+        Dim venster As FrmUnite = OpenVenster()
+        venster.cmbURL.Text = "www.unite-browser.example"
+        venster.knpGa.PerformClick()
+        Wacht(Function() Browser(venster).axw.Busy)
+        Assert.Equal("Bezig met openen...", venster.sbpInfo.Text)
+        Geladen(venster)
+        Assert.Equal(100, venster.pbVoortgang.Value)
+        Systeem.OFI = 1
+        KlikPaneel(venster.SBBrowser, venster.sbpRENVOBEX, MouseButtons.Left, 2)
+        Wacht(Function() venster.tcBrowser.TabCount = 2)
+        Systeem.OFI = 0
+        KlikPaneel(venster.SBBrowser, venster.sbpRENVOBEX, MouseButtons.Left, 2)
+        Geladen(venster)
+        Assert.Equal(2, venster.tcBrowser.TabCount)
+        venster.mnMSEWNT.PerformClick()
+        Wacht(Function() venster.tcBrowser.TabCount = 3)
+        Beantwoord("FrmOver", Sub(f) f.Close())
+        venster.ctmLOver.PerformClick()
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub BewerkenMenuEnAdresbalkMenu()
+        Dim venster As FrmUnite = OpenVenster()
+        Popup(venster.mnBew)
+        Assert.True(venster.mnAS.Enabled)
+        Assert.False(venster.mnKopie.Enabled)
+        Assert.False(venster.mnKnippen.Enabled)
+        Assert.False(venster.mnPlakken.Enabled)
+        venster.mnAS.PerformClick()
+        Popup(venster.mnBew)
+        Assert.True(venster.mnKopie.Enabled)
+        venster.mnKopie.PerformClick()
+        Assert.Contains("Welkom bij BeldeRex Unite.", Clipboard.GetText())
+        Clipboard.SetText("www.unite-browser.example")
+        venster.cmbURL.Text = ""
+        Popup(venster.ctmAdres)
+        Assert.True(venster.ctmUPeG.Enabled)
+        venster.ctmUPeG.PerformClick()
+        Wacht(Function() Browser(venster).axw.LocationURL = "http://www.unite-browser.example")
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub BronWeergevenEnOpslaan()
+        Dim venster As FrmUnite = OpenVenster()
+        venster.mnBW.PerformClick()
+        Dim bron As FrmSource = Application.OpenForms.OfType(Of FrmSource).Single()
+        Wacht(Function() bron.txtSource.Text.Contains("<title>BeldeRex startpagina</title>"))
+        bron.txtSource.Select(0, 6)
+        bron.ctmKopie.PerformClick()
+        Assert.Equal("<html>", Clipboard.GetText())
+        bron.Close()
+        venster.Dispose()
+    End Sub
+End Class
