@@ -115,6 +115,7 @@ Public Class OpstartEngine
                         Systeem.st = Systeem.taal
                         Systeem.taal = tls
                         Systeem.tbest = "talen\" & Systeem.taal & ".csv"
+                        Systeem.tl.Bestand = Systeem.tbest
                     End If
                 ' An empty first argument does nothing.
                 Case Nothing

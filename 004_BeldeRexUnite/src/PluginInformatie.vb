@@ -232,8 +232,8 @@ Public Class PluginInformatie
     Dim _best, _assembly, _cn As String
     Dim _st As Integer
     ''' <summary>
-    ''' Start type 1 starts the plugin on activation. Type 2 stops it as soon as it is set and keeps
-    ''' Start from starting it.
+    ''' Start type 1 starts the plugin on activation. Type 2 stops a started plugin as soon as it is
+    ''' set and keeps Start from starting it.
     ''' </summary>
     Public Property StartType() As Integer
         Get
@@ -241,7 +241,7 @@ Public Class PluginInformatie
         End Get
         Set(ByVal Value As Integer)
             _st = Value
-            If Value = 2 Then
+            If Value = 2 AndAlso Gestart Then
                 [Stop](False)
             End If
         End Set

@@ -39,12 +39,12 @@ Public Class clsLite
     Public Sub ZetLite(ByVal l As Boolean)
         Dim trg As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\IxriTra"
         Dim bron As String = Application.StartupPath
-        Dim hist As String = trg & "\URLges.mse"
-        Dim heis As String = bron & "\URLges.mse"
-        Dim popup As String = trg & "\popup.mse"
-        Dim poph As String = bron & "\popup.mse"
-        Dim fav As String = trg & "\Fav.mse"
-        Dim fah As String = bron & "\Fav.mse"
+        Dim hist As String = trg & "\URLges.renvobex"
+        Dim heis As String = bron & "\URLges.renvobex"
+        Dim popup As String = trg & "\popup.renvobex"
+        Dim poph As String = bron & "\popup.renvobex"
+        Dim fav As String = trg & "\Fav.renvobex"
+        Dim fah As String = bron & "\Fav.renvobex"
 
         If l Then
             If IO.Directory.Exists(trg) Then
@@ -59,7 +59,7 @@ Public Class clsLite
                     reg.type = Register.regtypes.CurrentUser
                     reg.WisInstelling(mseun, "", "", False)
                     reg.type = Register.regtypes.LocalMachine
-                    reg.WisInstelling("SOFTWARE\BeldeRex\Geïnstalleerd", "", "Unite.MSE", False)
+                    reg.WisInstelling("SOFTWARE\BeldeRex\Geïnstalleerd", "", "Unite.RENVOBEX", False)
                 Catch
                 End Try
             End If
@@ -74,7 +74,7 @@ Public Class clsLite
             If IO.File.Exists(heis) Then IO.File.Move(heis, hist)
             If IO.File.Exists(poph) Then IO.File.Move(poph, popup)
             If IO.File.Exists(fah) Then IO.File.Move(fah, fav)
-            reg.InstalleerNF("BeldeRex", "Unite.MSE", Application.ExecutablePath)
+            reg.InstalleerNF("BeldeRex", "Unite.RENVOBEX", Application.ExecutablePath)
             RegisterOpslaan()
         End If
     End Sub

@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Threading
 Imports BeldeRex.Unite
 Imports Xunit
@@ -6,9 +7,26 @@ Imports Xunit
 ''' Builds the program's main window as OpstartEngine.main does, and answers its dialogs.
 ''' </summary>
 Module Programma
-    Function OpenVenster(Optional ByVal url As String = "") As FrmUnite
+    ''' <summary>
+    ''' As the program starts: with nieuw, as on a first start (no settings, no data files).
+    ''' </summary>
+    Function OpenVenster(Optional ByVal url As String = "", Optional ByVal nieuw As Boolean = True, Optional ByVal updates As Boolean = False) As FrmUnite
+        If nieuw Then
+            Try
+                Systeem.reg.WisInstelling(BeldeRex.Register.regtypes.CurrentUser, "SOFTWARE\BeldeRex", "Unite.RENVOBEX")
+            Catch
+            End Try
+            For Each bestand As String In {"ixritra.cfg", "plugins.renvobex", Path.GetFileName(Systeem.bestand(Systeem.onderdeel.favorieten)), Path.GetFileName(Systeem.bestand(Systeem.onderdeel.popups)), Path.GetFileName(Systeem.bestand(Systeem.onderdeel.geschiedenis))}
+                File.Delete(Path.Combine(Systeem.AppPad(), bestand))
+            Next
+            Systeem.lite = False
+            File.Delete(Systeem.bestand(Systeem.onderdeel.favorieten))
+            File.Delete(Systeem.bestand(Systeem.onderdeel.popups))
+            File.Delete(Systeem.bestand(Systeem.onderdeel.geschiedenis))
+            ReDim Systeem.popup(0)
+        End If
         Systeem.Laadregister()
-        Systeem.gupd = False
+        Systeem.gupd = updates
         Systeem.tbest = "talen\" & Systeem.taal & ".csv"
         Systeem.tl = New BeldeRex.Taal.CLSTaal(Systeem.tbest, Systeem.AppPad())
         Dim venster As New FrmUnite

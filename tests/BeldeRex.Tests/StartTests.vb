@@ -5,23 +5,9 @@ Imports Xunit
 Public Class StartTests
     <Fact>
     Sub ProgrammaStartOpDeStartpagina()
-        ' As a user starts it: IxriTra.exe from its own folder, with no argument, settings of its own.
-        Dim thuis As String = NieuweMap()
-        Dim start As New ProcessStartInfo("mono", "IxriTra.exe") With {.UseShellExecute = False, .WorkingDirectory = Environment.CurrentDirectory}
-        start.EnvironmentVariables("HOME") = thuis
-        Using programma As Process = Process.Start(start)
-            Try
-                Dim einde As Date = Date.Now.AddSeconds(40)
-                Dim vensters As String = ""
-                Do Until vensters.Contains("""BeldeRex Unite.RENVOBEX - BeldeRex startpagina""") OrElse Date.Now > einde
-                    Threading.Thread.Sleep(500)
-                    Dim xwininfo As Process = Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                    vensters = xwininfo.StandardOutput.ReadToEnd()
-                Loop
-                Assert.Contains("""BeldeRex Unite.RENVOBEX - BeldeRex startpagina""", vensters)
-            Finally
-                programma.Kill()
-            End Try
+        Using p As New Proces()
+            p.Start("")
+            p.WachtOpVenster("BeldeRex Unite.RENVOBEX - BeldeRex startpagina")
         End Using
     End Sub
 
