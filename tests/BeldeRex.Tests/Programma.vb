@@ -110,6 +110,10 @@ Module Programma
                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                       If f.GetType().Name = naam AndAlso f.Visible Then
                                           klok.Stop()
+                                          ' As a user sees it first: painted. Mono's finalizer of a dialog
+                                          ' with an owner fails, so the dialog is not finalized.
+                                          f.Refresh()
+                                          GC.SuppressFinalize(f)
                                           actie(f)
                                           Exit For
                                       End If
@@ -124,7 +128,8 @@ Module Programma
     Function Bericht(ByVal knop As String) As Func(Of String)
         Dim tekst As String = Nothing
         Beantwoord("MessageBoxForm", Sub(f)
-                                         tekst = String.Join(" ", Alle(f).OfType(Of Label).Select(Function(l) l.Text).Concat({f.Text}))
+                                         ' Mono's message box draws its text itself and keeps it in a field.
+                                         tekst = String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(v) v.FieldType Is GetType(String)).Select(Function(v) CStr(v.GetValue(f))))
                                          Klik(f, knop)
                                      End Sub)
         Return Function() tekst
@@ -134,7 +139,14 @@ Module Programma
         Return c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(Alle(k)))
     End Function
 
+    ''' <summary>
+    ''' Clicks the button with this text, once the form (maybe on another thread) has it.
+    ''' </summary>
     Sub Klik(ByVal f As Form, ByVal tekst As String)
+        Dim einde As Date = Date.Now.AddSeconds(5)
+        Do Until Alle(f).OfType(Of System.Windows.Forms.Button).Any(Function(b) b.Text.Replace("&", "") = tekst) OrElse Date.Now > einde
+            Thread.Sleep(50)
+        Loop
         Alle(f).OfType(Of System.Windows.Forms.Button).First(Function(b) b.Text.Replace("&", "") = tekst).PerformClick()
     End Sub
 End Module

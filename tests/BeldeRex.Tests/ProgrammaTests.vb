@@ -1,0 +1,256 @@
+Imports System.IO
+Imports BeldeRex.Unite
+Imports Xunit
+
+Public Class ProgrammaTests
+    <Fact>
+    Sub FavorietenToevoegenBewerkenVerplaatsenOpenenEnWissen()
+        Dim venster As FrmUnite = OpenVenster()
+        Dim f As ucFavorieten = venster.ucF
+        venster.mnF.PerformClick()
+        Assert.True(f.Visible)
+        KlikKnop(f.tbF, f.tbbNieuw)
+        Ga(venster, "www.unite-browser.example")
+        Beantwoord("FrmFT", Sub(ft)
+                                CType(ft, FrmFT).txtTitel.Text = "Website"
+                                Klik(ft, "Toevoegen")
+                            End Sub)
+        f.mnNieuwe.PerformClick()
+        Assert.Equal({"BeldeRex startpagina;http://www.homepage.example", "Website;http://www.unite-browser.example"}, File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.favorieten)))
+        f.lvF.Items(1).Selected = True
+        KlikKnop(f.tbF, f.tbbOmhoog)
+        Assert.Equal("Website", f.lvF.Items(0).Text)
+        KlikKnop(f.tbF, f.tbbOmlaag)
+        Assert.Equal("Website", f.lvF.Items(1).Text)
+        Beantwoord("FrmFT", Sub(ft)
+                                CType(ft, FrmFT).txtTitel.Text = "Site"
+                                Klik(ft, "Bewerken")
+                            End Sub)
+        f.mnBw.PerformClick()
+        Assert.Equal("Site", f.lvF.Items(1).Text)
+        Systeem.OFI = 1
+        f.lvF.Items(0).Selected = True
+        Roep(f.lvF, "OnItemActivate", EventArgs.Empty)
+        Wacht(Function() venster.tcBrowser.TabCount = 2)
+        Geladen(venster)
+        Assert.Equal("BeldeRex startpagina", venster.tcBrowser.SelectedTab.Text)
+        Popup(venster.mnFav)
+        Assert.Equal({"Favorieten verbergen", "Huidige pagina toevoegen...", "-", "BeldeRex startpagina", "Site"}, venster.mnFav.MenuItems.Cast(Of MenuItem).Select(Function(m) m.Text))
+        Systeem.OFI = 0
+        venster.mnFav.MenuItems(4).PerformClick()
+        Wacht(Function() Browser(venster).axw.LocationURL = "http://www.unite-browser.example")
+        f.lvF.Items(1).Selected = True
+        Dim vraag As Func(Of String) = Bericht("Yes")
+        KlikKnop(f.tbF, f.tbbWis)
+        Assert.Contains("Site (http://www.unite-browser.example)", vraag())
+        Assert.Equal({"BeldeRex startpagina;http://www.homepage.example"}, File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.favorieten)))
+        Roep(f.pcbSluit, "OnClick", EventArgs.Empty)
+        Assert.False(f.Visible)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub AdresOpenenInEenNieuwTabblad()
+        Dim venster As FrmUnite = OpenVenster()
+        Ga(venster, "www.unite-browser.example")
+        Beantwoord("FrmURL", Sub(f)
+                                 Dim u As FrmURL = CType(f, FrmURL)
+                                 Assert.Contains("http://www.unite-browser.example", u.cmbURL.Items.Cast(Of String))
+                                 u.cmbURL.Text = ""
+                                 Assert.False(u.knpOK.Enabled)
+                                 u.knpThuis.PerformClick()
+                                 Assert.Equal("http://www.homepage.example", u.cmbURL.Text)
+                                 Assert.True(u.knpOK.Enabled)
+                                 u.chkNT.Checked = True
+                                 u.knpOK.PerformClick()
+                             End Sub)
+        venster.mnOpen.PerformClick()
+        Wacht(Function() venster.tcBrowser.TabCount = 2)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub InstellingenTonenBewarenEnToepassen()
+        Dim venster As FrmUnite = OpenVenster()
+        Ga(venster, "www.unite-browser.example")
+        Dim vragen As New List(Of String)
+        Beantwoord("FrmInstel", Sub(f)
+                                    Dim i As FrmInstel = CType(f, FrmInstel)
+                                    Assert.Equal({"http://www.homepage.example", "Nederlands", "Huidig tabblad", "Boven"}, {i.txtThuis.Text, i.cmbTalen.Text, i.cmbOFI.Text, i.cmbTabs.Text})
+                                    Assert.Equal({True, False, False, False, True, False}, {i.chkPB.Checked, i.chkNWB.Checked, i.chkZBV.Checked, i.chkLite.Checked, i.chkPG.Checked, i.chkAupgeb.Checked})
+                                    Assert.Contains("English", i.cmbTalen.Items.Cast(Of String))
+                                    i.cmbTalen.Text = "English"
+                                    i.tcInstel.SelectedTab = i.TbbSysteem
+                                    i.knpToepassen.PerformClick()
+                                    Assert.Equal("Cancel", i.knpAnnuleren.Text)
+                                    Dim wis As Func(Of String) = Bericht("Yes")
+                                    i.tcInstel.SelectedTab = i.TBPStandaard
+                                    i.knpWis.PerformClick()
+                                    vragen.Add(wis())
+                                    i.knpGeen.PerformClick()
+                                    Assert.Equal("about:blank", i.txtThuis.Text)
+                                    i.knpStandaard.PerformClick()
+                                    i.txtThuis.Text = "http://www.unite-browser.example/"
+                                    i.chkPB.Checked = False
+                                    i.chkNWB.Checked = True
+                                    i.chkZBV.Checked = True
+                                    i.cmbOFI.SelectedIndex = 1
+                                    i.cmbTabs.SelectedIndex = 1
+                                    Roep(i.chkAupgeb, "OnClick", EventArgs.Empty)
+                                    Assert.Equal("This change takes effect at the next start.", i.lblbh.Text)
+                                    Dim bewaar As Func(Of String) = Bericht("Yes")
+                                    i.knpOK.PerformClick()
+                                    vragen.Add(bewaar())
+                                End Sub)
+        venster.mnInstellingen.PerformClick()
+        Assert.Contains("Are you sure you want to clear the history?", vragen(0))
+        Assert.Contains("The home page has not been saved. Do you want to save it?", vragen(1))
+        Assert.False(File.Exists(Systeem.bestand(Systeem.onderdeel.geschiedenis)))
+        Dim reg As New BeldeRex.Register.klsSReg
+        Assert.Equal({"http://www.unite-browser.example/", "False", "True", "True", "English", "1", "1", "True"},
+                     {"website", "pb", "nwb", "zbv", "tl", "ofi", "tbs", "gupd"}.Select(Function(n) CStr(reg.InstellingOpenen(BeldeRex.Register.regtypes.CurrentUser, Systeem.mseun, n))))
+        Assert.False(venster.txtZoek.Visible)
+        Assert.Equal(TabAlignment.Bottom, venster.tcBrowser.Alignment)
+        Assert.Equal("&File", venster.mnBestand.Text)
+        Assert.Equal("Favourites", venster.ucF.lblF.Text)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub DraagbaarVerplaatstGegevensEnInstellingen()
+        Dim venster As FrmUnite = OpenVenster()
+        KlikKnop(venster.ucF.tbF, venster.ucF.tbbNieuw)
+        Dim registerFav As String = Systeem.bestand(Systeem.onderdeel.favorieten)
+        Beantwoord("FrmInstel", Sub(f)
+                                    CType(f, FrmInstel).chkLite.Checked = True
+                                    CType(f, FrmInstel).knpOK.PerformClick()
+                                End Sub)
+        venster.mnInstellingen.PerformClick()
+        Assert.True(Systeem.lite)
+        Assert.True(File.Exists(Path.Combine(Systeem.AppPad(), "ixritra.cfg")))
+        Assert.Equal(Path.Combine(Systeem.AppPad(), "Fav.renvobex"), Systeem.bestand(Systeem.onderdeel.favorieten).Replace("\", "/"))
+        Assert.Equal({"BeldeRex startpagina;http://www.homepage.example"}, File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.favorieten)))
+        Assert.False(File.Exists(registerFav))
+        Beantwoord("FrmOver", Sub(f)
+                                  Assert.Equal("Over... (lite)", f.Text)
+                                  f.Close()
+                              End Sub)
+        venster.mnOver.PerformClick()
+        Beantwoord("FrmInstel", Sub(f)
+                                    CType(f, FrmInstel).chkLite.Checked = False
+                                    CType(f, FrmInstel).knpOK.PerformClick()
+                                End Sub)
+        venster.mnInstellingen.PerformClick()
+        Assert.False(File.Exists(Path.Combine(Systeem.AppPad(), "ixritra.cfg")))
+        Assert.Equal({"BeldeRex startpagina;http://www.homepage.example"}, File.ReadAllLines(registerFav))
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub OverToontProgrammaMakerSysteemEnVersie()
+        Dim venster As FrmUnite = OpenVenster()
+        Dim teksten As New List(Of String)
+        Beantwoord("FrmOver", Sub(f)
+                                  teksten.Add(CType(f, FrmOver).Label1.Text)
+                                  f.Close()
+                              End Sub)
+        venster.mnOver.PerformClick()
+        Assert.Equal("BeldeRex Unite.RENVOBEX (Bèta)" & vbNewLine & "Gemaakt door Pieter de Vries." & vbNewLine & winversie.winver(True, False) & vbNewLine & "Versie " & Application.ProductVersion, teksten(0))
+        Systeem.tl.VanTaalNaam("English")
+        Systeem.tbest = "talen\English.csv"
+        Beantwoord("FrmOver", Sub(f)
+                                  teksten.Add(CType(f, FrmOver).Label1.Text)
+                                  f.Close()
+                              End Sub)
+        venster.mnOver.PerformClick()
+        Assert.EndsWith(vbNewLine & "Version " & Application.ProductVersion & vbNewLine & "Translated by BeldeRex.", teksten(1))
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub NieuweVersieOpDeUpdateserver()
+        Dim melding As Func(Of String) = Bericht("No")
+        Dim venster As FrmUnite = OpenVenster(updates:=True)
+        Wacht(Function() melding() IsNot Nothing)
+        Assert.Contains("Versie 3.0.0.0 is beschikbaar.", melding())
+        Dim vraag As Func(Of String) = Bericht("Yes")
+        venster.mnCV.PerformClick()
+        Wacht(Function() Browser(venster).axw.LocationURL = "http://updates.example/unite")
+        Assert.Contains("Wilt u de downloadpagina openen?", vraag())
+        Dim upd As New clsUpdate(Systeem.AppPad(), "9.0.0.0")
+        Dim geen As Integer
+        AddHandler upd.GeenNieuweVersie, Sub() geen += 1
+        upd.ControleerNu(False)
+        Wacht(Function() geen = 1)
+        upd.ControleerNu(True)
+        Dim einde As Date = Date.Now.AddSeconds(2)
+        Wacht(Function() Date.Now > einde)
+        Assert.Equal(1, geen)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub PhishingfilterWaarschuwtBijwerktEnMeldt()
+        Dim venster As FrmUnite = OpenVenster()
+        Ga(venster, "www.phishing.example")
+        Assert.True(venster.infb)
+        Assert.Equal("Waarschuwing: deze website staat op de lijst van phishingsites!", venster.ucInf.lblInfo.Text)
+        Dim klaar As Func(Of String) = Bericht("OK")
+        venster.mnPhiUpdate.PerformClick()
+        Wacht(Function() klaar() IsNot Nothing)
+        Assert.Contains("De lijst van phishingsites is bijgewerkt.", klaar())
+        Bericht("Yes")
+        venster.mnPhiR.PerformClick()
+        Wacht(Function() Browser(venster).axw.LocationURL = "http://phi.updates.example/?rap=www.phishing.example&ln=nl")
+        Geladen(venster)
+        Assert.Equal("Gemeld", venster.tcBrowser.SelectedTab.Text)
+        venster.Dispose()
+    End Sub
+
+    <Fact>
+    Sub PluginsStartenStoppenEnStartmodus()
+        Systeem.reg.InstellingOpslaan(BeldeRex.Register.regtypes.LocalMachine, "SOFTWARE\BeldeRex\Unite.MSE\LinksPlugin", "sort", "True")
+        Dim venster As FrmUnite = OpenVenster()
+        Popup(venster.mnPlins)
+        Assert.Equal("(geen plug-ins)", venster.mnPlins.MenuItems(2).Text)
+        Beantwoord("FrmPlugIns", Sub(f)
+                                     Dim p As FrmPlugIns = CType(f, FrmPlugIns)
+                                     Dim item As ListViewItem = p.lvPlugins.Items(0)
+                                     Assert.Equal({"MSE Web Links", "Handmatig", "©BeldeRex®"}, {item.Text, item.SubItems(1).Text, item.SubItems(3).Text})
+                                     Assert.EndsWith("LinksPlugin.dll", item.SubItems(2).Text)
+                                     item.Selected = True
+                                     Assert.True(p.knpStart.Enabled)
+                                     p.knpStart.PerformClick()
+                                     p.cbbStartmode.SelectedIndex = 1
+                                     p.knpSluit.PerformClick()
+                                 End Sub)
+        venster.mnPins.PerformClick()
+        Popup(venster.mnPlins)
+        Dim links As MenuItem = venster.mnPlins.MenuItems(2)
+        Assert.Equal({"Forum", "Website", "Startpagina", "-", "&Vernieuwen"}, links.MenuItems.Cast(Of MenuItem).Select(Function(m) m.Text))
+        links.MenuItems(1).PerformClick()
+        Wacht(Function() Browser(venster).axw.LocationURL = "http://www.unite-browser.example/")
+        venster.Dispose()
+
+        venster = OpenVenster(nieuw:=False)
+        Popup(venster.mnPlins)
+        Assert.Equal("BeldeRex Web", venster.mnPlins.MenuItems(2).Text)
+        Beantwoord("FrmPlugIns", Sub(f)
+                                     Dim p As FrmPlugIns = CType(f, FrmPlugIns)
+                                     p.lvPlugins.Items(0).Selected = True
+                                     p.knpStop.PerformClick()
+                                     p.cbbStartmode.SelectedIndex = 2
+                                     p.knpSluit.PerformClick()
+                                 End Sub)
+        Commando(venster, "unite:plugin")
+        Popup(venster.mnPlins)
+        Assert.Equal("(geen plug-ins)", venster.mnPlins.MenuItems(2).Text)
+        venster.Dispose()
+
+        venster = OpenVenster(nieuw:=False)
+        Popup(venster.mnPlins)
+        Assert.Equal("(geen plug-ins)", venster.mnPlins.MenuItems(2).Text)
+        Assert.EndsWith(";2", File.ReadAllText("plugins.renvobex").Trim())
+        venster.Dispose()
+    End Sub
+End Class
