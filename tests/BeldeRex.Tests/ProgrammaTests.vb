@@ -230,6 +230,9 @@ Public Class ProgrammaTests
         Assert.Equal({"Forum", "Website", "Startpagina", "-", "&Vernieuwen"}, links.MenuItems.Cast(Of MenuItem).Select(Function(m) m.Text))
         links.MenuItems(1).PerformClick()
         Wacht(Function() Browser(venster).axw.LocationURL = "http://www.unite-browser.example/")
+        Systeem.tl.VanTaalNaam("English")
+        Popup(venster.mnPlins)
+        Assert.Equal("&Refresh", venster.mnPlins.MenuItems(2).MenuItems(4).Text)
         venster.Dispose()
 
         venster = OpenVenster(nieuw:=False)
