@@ -157,7 +157,7 @@ Namespace AxSHDocVw
         End Sub
 
         Private Sub Navigeer(ByVal adres As String, ByVal nieuw As Boolean)
-            Dim voor As New DWebBrowserEvents2_BeforeNavigate2Event(Me, adres)
+            Dim voor As New DWebBrowserEvents2_BeforeNavigate2Event(adres)
             Veilig(Sub() RaiseEvent BeforeNavigate2(Me, voor))
             If voor.cancel Then Return
             Laden(adres, nieuw)
@@ -209,7 +209,7 @@ Namespace AxSHDocVw
             If nummer <> volgnummer Then Return
             _busy = False
             If html Is Nothing Then
-                Veilig(Sub() RaiseEvent NavigateError(Me, New DWebBrowserEvents2_NavigateErrorEvent(Me, adres, code)))
+                Veilig(Sub() RaiseEvent NavigateError(Me, New DWebBrowserEvents2_NavigateErrorEvent(Me, code)))
                 Return
             End If
             If nieuw Then
@@ -224,16 +224,17 @@ Namespace AxSHDocVw
             If adres.Contains("://") AndAlso Not adres.StartsWith("file:") Then doc.domain = New Uri(adres).Host
             _document = doc
             Dim zichtbaar As String = Regex.Replace(html, "<(script|style|title)[\s\S]*?</\1>", "", RegexOptions.IgnoreCase)
-            tekst.Text = WebUtility.HtmlDecode(Regex.Replace(zichtbaar, "<[^>]*>", "")).Trim().Replace(vbLf, vbCrLf)
+            zichtbaar = Regex.Replace(zichtbaar, "<(br|p|div|h\d|li|tr)\b", vbLf & "$0", RegexOptions.IgnoreCase)
+            tekst.Text = WebUtility.HtmlDecode(Regex.Replace(zichtbaar, "<[^>]*>", "")).Trim().Replace(vbCr, "").Replace(vbLf, vbCrLf)
             Dim beveiligd As Boolean = adres.StartsWith("https://", StringComparison.OrdinalIgnoreCase)
-            Veilig(Sub() RaiseEvent NavigateComplete2(Me, New DWebBrowserEvents2_NavigateComplete2Event(Me, adres)))
+            Veilig(Sub() RaiseEvent NavigateComplete2(Me, New DWebBrowserEvents2_NavigateComplete2Event))
             Veilig(Sub() RaiseEvent SetSecureLockIcon(Me, New DWebBrowserEvents2_SetSecureLockIconEvent(If(beveiligd, 6, 0))))
             Veilig(Sub() RaiseEvent CommandStateChange(Me, New DWebBrowserEvents2_CommandStateChangeEvent(1, positie < geschiedenis.Count - 1)))
             Veilig(Sub() RaiseEvent CommandStateChange(Me, New DWebBrowserEvents2_CommandStateChangeEvent(2, positie > 0)))
             Veilig(Sub() RaiseEvent ProgressChange(Me, New DWebBrowserEvents2_ProgressChangeEvent(100, 100)))
             Veilig(Sub() RaiseEvent StatusTextChange(Me, New DWebBrowserEvents2_StatusTextChangeEvent("")))
             Veilig(Sub() RaiseEvent DownloadComplete(Me, EventArgs.Empty))
-            Veilig(Sub() RaiseEvent DocumentComplete(Me, New DWebBrowserEvents2_DocumentCompleteEvent(Me, adres)))
+            Veilig(Sub() RaiseEvent DocumentComplete(Me, New DWebBrowserEvents2_DocumentCompleteEvent))
             Dim venster As Match = Regex.Match(html, "window\.open\(\s*[""']([^""']+)[""']")
             If venster.Success Then
                 Dim nieuwVenster As New DWebBrowserEvents2_NewWindow2Event

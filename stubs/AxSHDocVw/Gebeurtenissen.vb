@@ -2,41 +2,24 @@
 ' fields that the program reads and writes.
 Namespace AxSHDocVw
     Public Class DWebBrowserEvents2_BeforeNavigate2Event
-        Public pDisp As Object
         Public uRL As String
         Public cancel As Boolean
-        Public Sub New(ByVal pDisp As Object, ByVal uRL As String)
-            Me.pDisp = pDisp
+        Public Sub New(ByVal uRL As String)
             Me.uRL = uRL
         End Sub
     End Class
 
     Public Class DWebBrowserEvents2_NavigateComplete2Event
-        Public pDisp As Object
-        Public uRL As String
-        Public Sub New(ByVal pDisp As Object, ByVal uRL As String)
-            Me.pDisp = pDisp
-            Me.uRL = uRL
-        End Sub
     End Class
 
     Public Class DWebBrowserEvents2_DocumentCompleteEvent
-        Public pDisp As Object
-        Public uRL As String
-        Public Sub New(ByVal pDisp As Object, ByVal uRL As String)
-            Me.pDisp = pDisp
-            Me.uRL = uRL
-        End Sub
     End Class
 
     Public Class DWebBrowserEvents2_NavigateErrorEvent
         Public pDisp As Object
-        Public uRL As String
         Public statusCode As Integer
-        Public cancel As Boolean
-        Public Sub New(ByVal pDisp As Object, ByVal uRL As String, ByVal statusCode As Integer)
+        Public Sub New(ByVal pDisp As Object, ByVal statusCode As Integer)
             Me.pDisp = pDisp
-            Me.uRL = uRL
             Me.statusCode = statusCode
         End Sub
     End Class
@@ -79,8 +62,6 @@ Namespace AxSHDocVw
     End Class
 
     Public Class DWebBrowserEvents2_WindowClosingEvent
-        Public bIsChildWindow As Boolean
-        Public cancel As Boolean
     End Class
 
     ''' <summary>
