@@ -256,6 +256,7 @@ Public Class FavIcon
         objResponse = objRequest.GetResponse()
         reader = New System.IO.MemoryStream
         objResponse.GetResponseStream().CopyTo(reader)
+        reader.Position = 0
         ' Closing the response frees its connection. Image.FromStream needs its stream to stay
         ' open for as long as the image is used, so it reads from the copy in memory. Failed
         ' requests and non-image data throw here or in GetResponse.

@@ -1,3 +1,6 @@
+' Stand-in for Internet Explorer's web browser control (AxSHDocVw.AxWebBrowser). It renders
+' nothing: a page's text is shown in a read-only text box. Addresses load as the real control
+' loads them, with its events in its order, and only the members the program uses are here.
 Imports System.Collections.Concurrent
 Imports System.ComponentModel
 Imports System.IO
@@ -5,9 +8,6 @@ Imports System.Net
 Imports System.Text.RegularExpressions
 Imports System.Threading
 
-' Stand-in for Internet Explorer's web browser control (AxSHDocVw.AxWebBrowser). It renders
-' nothing: a page's text is shown in a read-only text box. Addresses load as the real control
-' loads them, with its events in its order, and only the members the program uses are here.
 Namespace AxSHDocVw
     Public Class AxWebBrowser
         Inherits Control

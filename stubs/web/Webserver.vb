@@ -1,3 +1,9 @@
+' Stand-in for every web host the code names. A proxy on 127.0.0.1 (http_proxy points at it):
+' "GET http://host/path" is answered from sites/HOST/PATH (a folder's index.html, or the file named
+' by its query), "CONNECT host:443" is answered over TLS with the certificate sites/stand-in.pfx.
+' Dynamic answers: the phishing report (?rap=DOMAIN, added to meldingen.txt), the web links
+' (links.php, ?gob sorts by visits) and the search engines' results pages. Anything else is 404.
+' Usage: Webserver.exe [port] [sites folder]
 Imports System.IO
 Imports System.Net
 Imports System.Net.Security
@@ -6,12 +12,6 @@ Imports System.Security.Cryptography.X509Certificates
 Imports System.Text
 Imports System.Threading
 
-' Stand-in for every web host the code names. A proxy on 127.0.0.1 (http_proxy points at it):
-' "GET http://host/path" is answered from sites/HOST/PATH (a folder's index.html, or the file named
-' by its query), "CONNECT host:443" is answered over TLS with the certificate sites/stand-in.pfx.
-' Dynamic answers: the phishing report (?rap=DOMAIN), the web links (links.php, ?gob sorts by
-' visits) and the search engines' results pages. Anything else is 404.
-' Usage: Webserver.exe [port] [sites folder]
 Module Webserver
     Private sites As String
     Private certificaat As X509Certificate2

@@ -20,14 +20,12 @@ Public Class Icoon
         LargeIcon
     End Enum
     ''' <summary>
-    ''' The icon the system shows for bestand, 16x16 (SmallIcon) or 32x32 (LargeIcon). When it has
-    ''' none, the icon file standaard is used if one is given.
+    ''' The icon the system shows for bestand, 16x16 (SmallIcon) or 32x32 (LargeIcon). The callers
+    ''' pass an empty tekst, which is not used.
     ''' </summary>
-    Public Shared Function KrijgStandaardIcoon(ByVal bestand As String, ByVal grootte As IconSize, ByVal standaard As String) As Image
+    Public Shared Function KrijgStandaardIcoon(ByVal bestand As String, ByVal grootte As IconSize, ByVal tekst As String) As Image
         Dim zijde As Integer = IIf(grootte = IconSize.LargeIcon, 32, 16)
-        Dim ico As Icon = Icon.ExtractAssociatedIcon(bestand)
-        If ico Is Nothing And standaard <> "" Then ico = New Icon(standaard)
-        Return New Bitmap(ico.ToBitmap(), zijde, zijde)
+        Return New Bitmap(Icon.ExtractAssociatedIcon(bestand).ToBitmap(), zijde, zijde)
     End Function
 End Class
 End Namespace
