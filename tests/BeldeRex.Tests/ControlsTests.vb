@@ -96,6 +96,7 @@ Public Class ControlsTests
         AddHandler b.PadVeranderd, Sub(p) paden.Add(p)
         AddHandler b.ActiveerBestand, Sub(f) bestanden.Add(f)
         b.openmap(map)
+        Assert.Equal({map}, paden)
         Dim namen = (From i As ListViewItem In lv.Items Select i.Text).ToArray()
         Assert.Equal({"..", "sub", "a.txt", "b.txt"}, namen.Take(2).Concat(namen.Skip(2).OrderBy(Function(n) n)))
         Assert.Equal(16, lv.SmallImageList.ImageSize.Width)
