@@ -67,6 +67,7 @@ Public Class LinksPlugin
                 LinksDownloaden()
             End If
         End If
+        frm.Dispose()
 
     End Sub
 

@@ -33,8 +33,10 @@ Partial Public Class FrmFT
         If fr.ShowDialog(parent) = Windows.Forms.DialogResult.OK Then
             FrmFT.Titel = fr.txtTitel.Text
             FrmFT.URL = fr.txtURL.Text
+            fr.Dispose()
             Return Windows.Forms.DialogResult.OK
         Else
+            fr.Dispose()
             Return Windows.Forms.DialogResult.Cancel
         End If
     End Function

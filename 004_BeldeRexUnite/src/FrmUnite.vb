@@ -285,6 +285,7 @@ Public Class FrmUnite
                 nieuweBrowser(f.cmbURL.Text)
             End If
         End If
+        f.Dispose()
     End Sub
     Private Sub FrmUnite_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The designer icons are cloned before the panels are cleared. Otherwise ZetIcoon would
@@ -349,6 +350,7 @@ Public Class FrmUnite
             tbest = "talen\" & f.cmbTalen.Text & ".csv"
             tl.VanTaalNaam(f.cmbTalen.Text)
         End If
+        f.Dispose()
     End Sub
     Private Sub mnPopupB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnPopupB.Click
         popupblocker()
@@ -366,6 +368,7 @@ Public Class FrmUnite
         Dim f As New FrmOver
         f.Text = tl.Waarde("over")
         f.ShowDialog()
+        f.Dispose()
         mnRENVOBEX.Checked = True
     End Sub
     Private Sub tcBrowser_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles tcBrowser.SelectedIndexChanged
@@ -577,6 +580,7 @@ Public Class FrmUnite
         Dim fp As New FrmPB
         fp.host = Me
         fp.ShowDialog()
+        fp.Dispose()
     End Sub
 
     Private Sub mnMSEF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnMSEF.Click
@@ -956,14 +960,17 @@ Public Class FrmUnite
         upd.ControleerNu(False)
     End Sub
     Private Sub upd_GeenNieuweVersie(ByVal sender As Object, ByVal e As System.EventArgs) Handles upd.GeenNieuweVersie
+        If Me.InvokeRequired Then Me.Invoke(New clsUpdate.GeenNieuweVersieEventHandler(AddressOf upd_GeenNieuweVersie), sender, e) : Exit Sub
         MessageBox.Show(Me, tl.Waarde("gnvb"), prog, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub upd_NieuweVersie(ByVal sender As Object, ByVal e As clsUpdate.NieuweVersieEventArgs) Handles upd.NieuweVersie
+        If Me.InvokeRequired Then Me.Invoke(New clsUpdate.NieuweVersieEventHandler(AddressOf upd_NieuweVersie), sender, e) : Exit Sub
         ' "%ver" takes the new version number and "%nl" a line break.
         If MessageBox.Show(Me, tl.Waarde("nvb", "%ver", e.Versie, "%nl", vbCrLf), prog, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then RaiseEvent NieuweURL(upd.DownloadURL)
     End Sub
     Private Sub phi_UpdateVoltooid() Handles phi.UpdateVoltooid
+        If Me.InvokeRequired Then Me.Invoke(New clsphi.UpdateVoltooidEventHandler(AddressOf phi_UpdateVoltooid)) : Exit Sub
         MessageBox.Show(Me, tl.Waarde("updv"), prog, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
@@ -981,6 +988,7 @@ Public Class FrmUnite
     Public Sub PluginInstellingen()
         Dim pi As New FrmPlugIns(tl, pll)
         pi.ShowDialog()
+        pi.Dispose()
     End Sub
 
     Private Sub ResetPluginsMenu()

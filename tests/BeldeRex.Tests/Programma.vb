@@ -102,25 +102,26 @@ Module Programma
 
     ''' <summary>
     ''' Once a form whose type is named naam opens (MessageBoxForm for a message box), actie gets
-    ''' it; the texts of the message boxes answered are added to meldingen.
+    ''' it; gives back the form answered.
     ''' </summary>
-    Sub Beantwoord(ByVal naam As String, ByVal actie As Action(Of Form))
+    Function Beantwoord(ByVal naam As String, ByVal actie As Action(Of Form)) As Func(Of Form)
+        Dim dialoog As Form = Nothing
         Dim klok As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler klok.Tick, Sub()
                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
                                       If f.GetType().Name = naam AndAlso f.Visible Then
                                           klok.Stop()
-                                          ' As a user sees it first: painted. Mono's finalizer of a dialog
-                                          ' with an owner fails, so the dialog is not finalized.
+                                          ' As a user sees it first: painted.
                                           f.Refresh()
-                                          GC.SuppressFinalize(f)
+                                          dialoog = f
                                           actie(f)
                                           Exit For
                                       End If
                                   Next
                               End Sub
         klok.Start()
-    End Sub
+        Return Function() dialoog
+    End Function
 
     ''' <summary>
     ''' Answers the next message box with the button whose text is knop, and gives back its text.
@@ -129,7 +130,8 @@ Module Programma
         Dim tekst As String = Nothing
         Beantwoord("MessageBoxForm", Sub(f)
                                          ' Mono's message box draws its text itself and keeps it in a field.
-                                         tekst = String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(v) v.FieldType Is GetType(String)).Select(Function(v) CStr(v.GetValue(f))))
+                                         ' One shown from another thread than the window's counts as not shown.
+                                         If Not f.InvokeRequired Then tekst = String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Where(Function(v) v.FieldType Is GetType(String)).Select(Function(v) CStr(v.GetValue(f))))
                                          Klik(f, knop)
                                      End Sub)
         Return Function() tekst

@@ -11,11 +11,12 @@ Public Class ProgrammaTests
         Assert.True(f.Visible)
         KlikKnop(f.tbF, f.tbbNieuw)
         Ga(venster, "www.unite-browser.example")
-        Beantwoord("FrmFT", Sub(ft)
-                                CType(ft, FrmFT).txtTitel.Text = "Website"
-                                Klik(ft, "Toevoegen")
-                            End Sub)
+        Dim toevoegen As Func(Of Form) = Beantwoord("FrmFT", Sub(ft)
+                                                             CType(ft, FrmFT).txtTitel.Text = "Website"
+                                                             Klik(ft, "Toevoegen")
+                                                         End Sub)
         f.mnNieuwe.PerformClick()
+        Assert.True(toevoegen().IsDisposed)
         Assert.Equal({"BeldeRex startpagina;http://www.homepage.example", "Website;http://www.unite-browser.example"}, File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.favorieten)))
         f.lvF.Items(1).Selected = True
         KlikKnop(f.tbF, f.tbbOmhoog)
@@ -53,18 +54,19 @@ Public Class ProgrammaTests
     Sub AdresOpenenInEenNieuwTabblad()
         Dim venster As FrmUnite = OpenVenster()
         Ga(venster, "www.unite-browser.example")
-        Beantwoord("FrmURL", Sub(f)
-                                 Dim u As FrmURL = CType(f, FrmURL)
-                                 Assert.Contains("http://www.unite-browser.example", u.cmbURL.Items.Cast(Of String))
-                                 u.cmbURL.Text = ""
-                                 Assert.False(u.knpOK.Enabled)
-                                 u.knpThuis.PerformClick()
-                                 Assert.Equal("http://www.homepage.example", u.cmbURL.Text)
-                                 Assert.True(u.knpOK.Enabled)
-                                 u.chkNT.Checked = True
-                                 u.knpOK.PerformClick()
-                             End Sub)
+        Dim dialoog As Func(Of Form) = Beantwoord("FrmURL", Sub(f)
+                                                                Dim u As FrmURL = CType(f, FrmURL)
+                                                                Assert.Contains("http://www.unite-browser.example", u.cmbURL.Items.Cast(Of String))
+                                                                u.cmbURL.Text = ""
+                                                                Assert.False(u.knpOK.Enabled)
+                                                                u.knpThuis.PerformClick()
+                                                                Assert.Equal("http://www.homepage.example", u.cmbURL.Text)
+                                                                Assert.True(u.knpOK.Enabled)
+                                                                u.chkNT.Checked = True
+                                                                u.knpOK.PerformClick()
+                                                            End Sub)
         venster.mnOpen.PerformClick()
+        Assert.True(dialoog().IsDisposed)
         Wacht(Function() venster.tcBrowser.TabCount = 2)
         venster.Dispose()
     End Sub
@@ -74,35 +76,36 @@ Public Class ProgrammaTests
         Dim venster As FrmUnite = OpenVenster()
         Ga(venster, "www.unite-browser.example")
         Dim vragen As New List(Of String)
-        Beantwoord("FrmInstel", Sub(f)
-                                    Dim i As FrmInstel = CType(f, FrmInstel)
-                                    Assert.Equal({"http://www.homepage.example", "Nederlands", "Huidig tabblad", "Boven"}, {i.txtThuis.Text, i.cmbTalen.Text, i.cmbOFI.Text, i.cmbTabs.Text})
-                                    Assert.Equal({True, False, False, False, True, False}, {i.chkPB.Checked, i.chkNWB.Checked, i.chkZBV.Checked, i.chkLite.Checked, i.chkPG.Checked, i.chkAupgeb.Checked})
-                                    Assert.Contains("English", i.cmbTalen.Items.Cast(Of String))
-                                    i.cmbTalen.Text = "English"
-                                    i.tcInstel.SelectedTab = i.TbbSysteem
-                                    i.knpToepassen.PerformClick()
-                                    Assert.Equal("Cancel", i.knpAnnuleren.Text)
-                                    Dim wis As Func(Of String) = Bericht("Yes")
-                                    i.tcInstel.SelectedTab = i.TBPStandaard
-                                    i.knpWis.PerformClick()
-                                    vragen.Add(wis())
-                                    i.knpGeen.PerformClick()
-                                    Assert.Equal("about:blank", i.txtThuis.Text)
-                                    i.knpStandaard.PerformClick()
-                                    i.txtThuis.Text = "http://www.unite-browser.example/"
-                                    i.chkPB.Checked = False
-                                    i.chkNWB.Checked = True
-                                    i.chkZBV.Checked = True
-                                    i.cmbOFI.SelectedIndex = 1
-                                    i.cmbTabs.SelectedIndex = 1
-                                    Roep(i.chkAupgeb, "OnClick", EventArgs.Empty)
-                                    Assert.Equal("This change takes effect at the next start.", i.lblbh.Text)
-                                    Dim bewaar As Func(Of String) = Bericht("Yes")
-                                    i.knpOK.PerformClick()
-                                    vragen.Add(bewaar())
-                                End Sub)
+        Dim dialoog As Func(Of Form) = Beantwoord("FrmInstel", Sub(f)
+                                                                   Dim i As FrmInstel = CType(f, FrmInstel)
+                                                                   Assert.Equal({"http://www.homepage.example", "Nederlands", "Huidig tabblad", "Boven"}, {i.txtThuis.Text, i.cmbTalen.Text, i.cmbOFI.Text, i.cmbTabs.Text})
+                                                                   Assert.Equal({True, False, False, False, True, False}, {i.chkPB.Checked, i.chkNWB.Checked, i.chkZBV.Checked, i.chkLite.Checked, i.chkPG.Checked, i.chkAupgeb.Checked})
+                                                                   Assert.Contains("English", i.cmbTalen.Items.Cast(Of String))
+                                                                   i.cmbTalen.Text = "English"
+                                                                   i.tcInstel.SelectedTab = i.TbbSysteem
+                                                                   i.knpToepassen.PerformClick()
+                                                                   Assert.Equal("Cancel", i.knpAnnuleren.Text)
+                                                                   Dim wis As Func(Of String) = Bericht("Yes")
+                                                                   i.tcInstel.SelectedTab = i.TBPStandaard
+                                                                   i.knpWis.PerformClick()
+                                                                   vragen.Add(wis())
+                                                                   i.knpGeen.PerformClick()
+                                                                   Assert.Equal("about:blank", i.txtThuis.Text)
+                                                                   i.knpStandaard.PerformClick()
+                                                                   i.txtThuis.Text = "http://www.unite-browser.example/"
+                                                                   i.chkPB.Checked = False
+                                                                   i.chkNWB.Checked = True
+                                                                   i.chkZBV.Checked = True
+                                                                   i.cmbOFI.SelectedIndex = 1
+                                                                   i.cmbTabs.SelectedIndex = 1
+                                                                   Roep(i.chkAupgeb, "OnClick", EventArgs.Empty)
+                                                                   Assert.Equal("This change takes effect at the next start.", i.lblbh.Text)
+                                                                   Dim bewaar As Func(Of String) = Bericht("Yes")
+                                                                   i.knpOK.PerformClick()
+                                                                   vragen.Add(bewaar())
+                                                               End Sub)
         venster.mnInstellingen.PerformClick()
+        Assert.True(dialoog().IsDisposed)
         Assert.Contains("Are you sure you want to clear the history?", vragen(0))
         Assert.Contains("The home page has not been saved. Do you want to save it?", vragen(1))
         Assert.False(File.Exists(Systeem.bestand(Systeem.onderdeel.geschiedenis)))
@@ -150,11 +153,12 @@ Public Class ProgrammaTests
     Sub OverToontProgrammaMakerSysteemEnVersie()
         Dim venster As FrmUnite = OpenVenster()
         Dim teksten As New List(Of String)
-        Beantwoord("FrmOver", Sub(f)
-                                  teksten.Add(CType(f, FrmOver).Label1.Text)
-                                  f.Close()
-                              End Sub)
+        Dim dialoog As Func(Of Form) = Beantwoord("FrmOver", Sub(f)
+                                                                 teksten.Add(CType(f, FrmOver).Label1.Text)
+                                                                 f.Close()
+                                                             End Sub)
         venster.mnOver.PerformClick()
+        Assert.True(dialoog().IsDisposed)
         Assert.Equal("BeldeRex Unite.RENVOBEX (Bèta)" & vbNewLine & "Gemaakt door Pieter de Vries." & vbNewLine & winversie.winver(True, False) & vbNewLine & "Versie " & Application.ProductVersion, teksten(0))
         Systeem.tl.VanTaalNaam("English")
         Systeem.tbest = "talen\English.csv"
@@ -213,18 +217,19 @@ Public Class ProgrammaTests
         Dim venster As FrmUnite = OpenVenster()
         Popup(venster.mnPlins)
         Assert.Equal("(geen plug-ins)", venster.mnPlins.MenuItems(2).Text)
-        Beantwoord("FrmPlugIns", Sub(f)
-                                     Dim p As FrmPlugIns = CType(f, FrmPlugIns)
-                                     Dim item As ListViewItem = p.lvPlugins.Items(0)
-                                     Assert.Equal({"MSE Web Links", "Handmatig", "©BeldeRex®"}, {item.Text, item.SubItems(1).Text, item.SubItems(3).Text})
-                                     Assert.EndsWith("LinksPlugin.dll", item.SubItems(2).Text)
-                                     item.Selected = True
-                                     Assert.True(p.knpStart.Enabled)
-                                     p.knpStart.PerformClick()
-                                     p.cbbStartmode.SelectedIndex = 1
-                                     p.knpSluit.PerformClick()
-                                 End Sub)
+        Dim dialoog As Func(Of Form) = Beantwoord("FrmPlugIns", Sub(f)
+                                                                    Dim p As FrmPlugIns = CType(f, FrmPlugIns)
+                                                                    Dim item As ListViewItem = p.lvPlugins.Items(0)
+                                                                    Assert.Equal({"MSE Web Links", "Handmatig", "©BeldeRex®"}, {item.Text, item.SubItems(1).Text, item.SubItems(3).Text})
+                                                                    Assert.EndsWith("LinksPlugin.dll", item.SubItems(2).Text)
+                                                                    item.Selected = True
+                                                                    Assert.True(p.knpStart.Enabled)
+                                                                    p.knpStart.PerformClick()
+                                                                    p.cbbStartmode.SelectedIndex = 1
+                                                                    p.knpSluit.PerformClick()
+                                                                End Sub)
         venster.mnPins.PerformClick()
+        Assert.True(dialoog().IsDisposed)
         Popup(venster.mnPlins)
         Dim links As MenuItem = venster.mnPlins.MenuItems(2)
         Assert.Equal({"Forum", "Website", "Startpagina", "-", "&Vernieuwen"}, links.MenuItems.Cast(Of MenuItem).Select(Function(m) m.Text))

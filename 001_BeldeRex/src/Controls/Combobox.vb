@@ -51,7 +51,7 @@ Public Class Combobox
     <System.ComponentModel.Description("Kan er naar de control geplakt worden.")> _
     Public ReadOnly Property KanPlakken() As Boolean
         Get
-            Dim iets As String = Clipboard.GetDataObject.GetData(DataFormats.Text, False)
+            Dim iets As String = Clipboard.GetDataObject?.GetData(DataFormats.Text, False)
             If iets = "" Then Return False
             Return True
         End Get
@@ -160,7 +160,7 @@ Public Class Combobox
     End Sub
 
     Sub Plakken()
-        Dim pl As String = Clipboard.GetDataObject.GetData(DataFormats.Text, False)
+        Dim pl As String = Clipboard.GetDataObject?.GetData(DataFormats.Text, False)
         Me.SelectedText = pl
     End Sub
 
