@@ -11,6 +11,7 @@ runner=$(dirname "$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/
 cp "$runner"/*.dll "$bin"/ && cp "$runner/xunit.console.exe" "$bin/Proeven.exe" && cp "$runner/xunit.console.exe.config" "$bin/Proeven.exe.config"
 export HOME=$(mktemp -d) XDG_DATA_HOME= XDG_CONFIG_HOME=
 mkdir -p "$HOME/.mono"
+cert-sync --quiet --user stubs/web/stand-in-ca.crt
 Xvfb -displayfd 3 -screen 0 1024x768x24 -nolisten tcp 3>"$HOME/display" >/dev/null 2>&1 &
 xvfb=$!
 for i in $(seq 50); do [ -s "$HOME/display" ] && break; sleep 0.1; done

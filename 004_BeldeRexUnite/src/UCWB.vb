@@ -273,7 +273,7 @@ Public Class UCWB
         Else
             If Tab.ImageIndex <> 0 Then
                 Dim i As Integer
-                Dim TabIndexes() As Integer
+                Dim TabIndexes(0) As Integer
 
                 For i = 0 To tc.TabPages.Count - 1
                     If tc.TabPages(i).ImageIndex <> Tab.ImageIndex Then

@@ -46,6 +46,15 @@ Namespace AxSHDocVw
             Controls.Add(tekst)
         End Sub
 
+        ''' <summary>
+        ''' Mono's text box takes its first height back when its window is made, after the dock laid
+        ''' it out, so it is laid out again once the windows are made.
+        ''' </summary>
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            PerformLayout()
+        End Sub
+
         Public Property OcxState As AxHost.State
         Public Property RegisterAsBrowser As Boolean
 
@@ -193,8 +202,6 @@ Namespace AxSHDocVw
             If adres.StartsWith("about:") Then Return ""
             If adres.StartsWith("http://", StringComparison.OrdinalIgnoreCase) OrElse adres.StartsWith("https://", StringComparison.OrdinalIgnoreCase) Then
                 Dim verzoek As WebRequest = WebRequest.Create(adres)
-                ' The web stand-in answers https with a certificate of its own.
-                If TypeOf verzoek Is HttpWebRequest Then CType(verzoek, HttpWebRequest).ServerCertificateValidationCallback = Function(a, b, c, d) True
                 Using antwoord As WebResponse = verzoek.GetResponse(), lezer As New StreamReader(antwoord.GetResponseStream())
                     Return lezer.ReadToEnd()
                 End Using

@@ -47,6 +47,8 @@ Public Class BrowserTests
         Commando(venster, "unite:nieuw")
         Wacht(Function() venster.tcBrowser.TabCount = 2)
         Geladen(venster)
+        ' The page's view, the browser control's text view, fills the new tab.
+        Assert.Equal(venster.tcBrowser.SelectedTab.ClientSize, Browser(venster).axw.Controls(0).Size)
         Commando(venster, "unite:onder")
         Assert.Equal(TabAlignment.Bottom, venster.tcBrowser.Alignment)
         Assert.Equal("1", Systeem.reg.InstellingOpenen(BeldeRex.Register.regtypes.CurrentUser, Systeem.mseun, "tbs"))
@@ -143,6 +145,14 @@ Public Class BrowserTests
     Sub TitelsVanVensterEnTabbladen()
         Dim venster As FrmUnite = OpenVenster()
         Assert.True(Browser(venster).Tab.ImageIndex > 0)
+        venster.mnNT.PerformClick()
+        Wacht(Function() venster.tcBrowser.TabCount = 2)
+        Geladen(venster)
+        venster.tcBrowser.SelectedIndex = 0
+        Dim icoon As Integer = Browser(venster).Tab.ImageIndex
+        Ga(venster, "http://forum.unite-browser.example/")
+        Assert.NotEqual(icoon, Browser(venster).Tab.ImageIndex)
+        Assert.True(Browser(venster).Tab.ImageIndex > 0)
         Ga(venster, "http://www.homepage.example/lang.html")
         Assert.Equal("Een pagina met een heel erg la...", venster.tcBrowser.SelectedTab.Text)
         Systeem._nwb = True
@@ -222,6 +232,10 @@ Public Class BrowserTests
         Ga(venster, "https://www.secure.example/")
         Assert.Equal("Beveiligde pagina", venster.tcBrowser.SelectedTab.Text)
         Assert.NotNull(venster.sbpBev.Icon)
+        venster.mnBW.PerformClick()
+        Dim bron As FrmSource = Application.OpenForms.OfType(Of FrmSource).Single()
+        Wacht(Function() bron.txtSource.Text.Contains("<title>Beveiligde pagina</title>"))
+        bron.Close()
         Ga(venster, "http://www.unite-browser.example/")
         Assert.Null(venster.sbpBev.Icon)
         venster.Dispose()
