@@ -12,7 +12,9 @@ cp "$runner"/*.dll "$bin"/ && cp "$runner/xunit.console.exe" "$bin/Proeven.exe" 
 export HOME=$(mktemp -d) XDG_DATA_HOME= XDG_CONFIG_HOME=
 mkdir -p "$HOME/.mono"
 cert-sync --quiet --user stubs/web/stand-in-ca.crt
-Xvfb -displayfd 3 -screen 0 1024x768x24 -nolisten tcp 3>"$HOME/display" >/dev/null 2>&1 &
+# -noreset: the X server does not reset when its last client leaves, which would refuse a
+# program that connects just then.
+Xvfb -displayfd 3 -screen 0 1024x768x24 -nolisten tcp -noreset 3>"$HOME/display" >/dev/null 2>&1 &
 xvfb=$!
 for i in $(seq 50); do [ -s "$HOME/display" ] && break; sleep 0.1; done
 mono stubs/web/bin/Debug/net48/Webserver.exe 18093 stubs/web/sites >"$HOME/web.log" 2>&1 &

@@ -14,16 +14,19 @@ Public Class FrmSource
 	Private WithEvents tl As Taal.CLSTaal
 	Private url As String
 	Public trd As System.Threading.Thread
+	' The form's thread, where Download shows what it reads.
+	Private venster As System.Threading.SynchronizationContext
 
 	''' <summary>
-	''' Runs on the thread started by StartDownload, not on the form's thread.
+	''' Runs on the thread started by StartDownload, not on the form's thread, so it hands what it
+	''' shows to the form's thread.
 	''' </summary>
 	Private Sub Download()
 		Dim sl As System.Net.WebClient
 		Dim wg As String
 		Dim tw As Integer
 
-		lblURL.Text = tl.Waarde("bdld")
+		venster.Post(Sub(s) lblURL.Text = tl.Waarde("bdld"), Nothing)
 
 		sl = New System.Net.WebClient
 		wg = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache)
@@ -45,12 +48,13 @@ Public Class FrmSource
 		FileClose(tw)
 
 		System.IO.File.Delete(wg)
-		txtSource.Text = be
+		venster.Post(Sub(s) txtSource.Text = be, Nothing)
 
-		lblURL.Text = tl.Waarde("url") & ": " & url
+		venster.Post(Sub(s) lblURL.Text = tl.Waarde("url") & ": " & url, Nothing)
 	End Sub
 
 	Public Sub StartDownload()
+		venster = System.Threading.SynchronizationContext.Current
 		trd = New System.Threading.Thread(AddressOf Download)
 		trd.Start()
 	End Sub

@@ -295,7 +295,10 @@ Public Class BrowserTests
         Dim venster As FrmUnite = OpenVenster()
         venster.mnBW.PerformClick()
         Dim bron As FrmSource = Application.OpenForms.OfType(Of FrmSource).Single()
+        Dim andereDraad As Boolean
+        AddHandler bron.txtSource.TextChanged, Sub() andereDraad = andereDraad OrElse bron.txtSource.InvokeRequired
         Wacht(Function() bron.txtSource.Text.Contains("<title>BeldeRex startpagina</title>"))
+        Assert.False(andereDraad, "source shown from the download's thread")
         Dim doel As String = Path.Combine(NieuweMap(), "bron.html")
         Beantwoord("DialogForm", Sub(f)
                                      Alle(f).OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = doel
