@@ -140,8 +140,8 @@ Partial Class FrmPlugIns
         Me.Controls.Add(Me.cbbStartmode)
         Me.Controls.Add(Me.knpStart)
         Me.Controls.Add(Me.knpSluit)
-        Me.Controls.Add(Me.lvPlugins)
         Me.Controls.Add(Me.knpStop)
+        Me.Controls.Add(Me.lvPlugins)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.MaximizeBox = False
         Me.MinimizeBox = False

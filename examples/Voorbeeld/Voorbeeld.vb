@@ -23,7 +23,7 @@ Module Voorbeeld
         Dim venster As New Form With {.Text = "BeldeRex voorbeeld", .ClientSize = New Size(420, 360)}
         Dim adres As New Combobox With {.Dock = DockStyle.Top}
         Dim lijn As New Scheidingslijn With {.Titel = "Bestanden", .Dock = DockStyle.Top, .Height = 16}
-        Dim blader As New Bladerbox With {.Dock = DockStyle.Fill, .MapIcoonKlein = New Bitmap(16, 16), .MapIcoonGroot = New Bitmap(32, 32), .Filter = {"*.*"}}
+        Dim blader As New Bladerbox With {.Dock = DockStyle.Fill, .MapIcoonKlein = New Bitmap(16, 16), .MapIcoonGroot = New Bitmap(32, 32)}
         Dim omhoog As New BeldeRex.Controls.Button With {.Text = "&Omhoog", .Dock = DockStyle.Bottom}
         AddHandler omhoog.Click, Sub() blader.omhoog()
         AddHandler blader.PadVeranderd, Sub(pad) adres.Text = pad

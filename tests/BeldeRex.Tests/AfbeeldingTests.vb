@@ -1,6 +1,5 @@
 Imports System.IO
 Imports BeldeRex.Afbeelding
-Imports BeldeRex.Register
 Imports Xunit
 
 Public Class AfbeeldingTests
@@ -48,12 +47,11 @@ Public Class AfbeeldingTests
         Dim a As New afbAchtergrond With {.progmap = map & "/", .bestops = "achtergrond.bmp", .programma = "Test"}
         Assert.NotEqual(0, a.WindowsAchtergrond(openen.UitBestand, MaakBmp(map, 4, 4)))
         Assert.True(File.Exists(Path.Combine(map, "achtergrond.bmp")))
+        Assert.Equal(map & "/achtergrond.bmp", a.HuidigeAchtergrond())
         a.afb = New Bitmap(6, 6)
         Assert.NotEqual(0, a.WindowsAchtergrond(openen.Image))
         Assert.Equal(6, Image.FromFile(Path.Combine(map, "achtergrond.bmp")).Width)
         Assert.NotEqual(0, a.GeenAchtergrond())
-        Dim reg As New klsSReg
-        reg.InstellingOpslaan(regtypes.CurrentUser, "Control Panel\Desktop", "Wallpaper", "/pad/bureaublad.bmp")
-        Assert.Equal("/pad/bureaublad.bmp", a.HuidigeAchtergrond())
+        Assert.Equal("", a.HuidigeAchtergrond())
     End Sub
 End Class

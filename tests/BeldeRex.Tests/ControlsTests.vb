@@ -117,5 +117,9 @@ Public Class ControlsTests
         b.Weergave = Bladerbox.WeergaveType.GroteIconen
         Assert.Equal(32, lv.LargeImageList.ImageSize.Width)
         Assert.Equal(4, lv.Items.Count)
+        Dim alles As New Bladerbox With {.MapIcoonKlein = New Bitmap(16, 16), .MapIcoonGroot = New Bitmap(32, 32)}
+        OpFormulier(alles)
+        alles.openmap(map)
+        Assert.Equal(5, CType(alles.Controls(0), ListView).Items.Count)
     End Sub
 End Class

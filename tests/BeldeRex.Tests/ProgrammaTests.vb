@@ -246,7 +246,10 @@ Public Class ProgrammaTests
         Beantwoord("FrmPlugIns", Sub(f)
                                      Dim p As FrmPlugIns = CType(f, FrmPlugIns)
                                      p.lvPlugins.Items(0).Selected = True
+                                     Assert.Same(p.knpStop, p.GetChildAtPoint(New Point(p.knpStop.Left + p.knpStop.Width \ 2, p.knpStop.Top + p.knpStop.Height \ 2)))
                                      p.knpStop.PerformClick()
+                                     Popup(venster.mnPlins)
+                                     Assert.Equal("(geen plug-ins)", venster.mnPlins.MenuItems(2).Text)
                                      p.cbbStartmode.SelectedIndex = 2
                                      p.knpSluit.PerformClick()
                                  End Sub)

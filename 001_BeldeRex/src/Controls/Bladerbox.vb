@@ -6,7 +6,7 @@ Namespace Controls
         Private WithEvents lv As New ListView
         Private _pad As String
         Private _station As String
-        Private _filter() As String
+        Private _filter() As String = {"*.*"}
         Private _icoontjes As New Windows.Forms.ImageList
         Private _mapicoonkl, _mapicoongr As Image
         Private _ohk As Boolean = True
