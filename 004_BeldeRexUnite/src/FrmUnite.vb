@@ -57,6 +57,10 @@ Public Class FrmUnite
 
     Private WithEvents phi As clsphi = New clsphi
     Private WithEvents upd As clsUpdate
+    ' The window's thread, where the update and phishing list handlers show their messages. Under
+    ' Mono InvokeRequired is False on every thread until the window has been created, and Load
+    ' starts the update check while it is being created, so the handlers compare threads.
+    Private ReadOnly venster As Threading.Thread = Threading.Thread.CurrentThread
     Private WithEvents pll As clPluginLader
 #End Region
 
@@ -960,17 +964,17 @@ Public Class FrmUnite
         upd.ControleerNu(False)
     End Sub
     Private Sub upd_GeenNieuweVersie(ByVal sender As Object, ByVal e As System.EventArgs) Handles upd.GeenNieuweVersie
-        If Me.InvokeRequired Then Me.Invoke(New clsUpdate.GeenNieuweVersieEventHandler(AddressOf upd_GeenNieuweVersie), sender, e) : Exit Sub
+        If Threading.Thread.CurrentThread IsNot venster Then Me.BeginInvoke(New clsUpdate.GeenNieuweVersieEventHandler(AddressOf upd_GeenNieuweVersie), sender, e) : Exit Sub
         MessageBox.Show(Me, tl.Waarde("gnvb"), prog, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
     Private Sub upd_NieuweVersie(ByVal sender As Object, ByVal e As clsUpdate.NieuweVersieEventArgs) Handles upd.NieuweVersie
-        If Me.InvokeRequired Then Me.Invoke(New clsUpdate.NieuweVersieEventHandler(AddressOf upd_NieuweVersie), sender, e) : Exit Sub
+        If Threading.Thread.CurrentThread IsNot venster Then Me.BeginInvoke(New clsUpdate.NieuweVersieEventHandler(AddressOf upd_NieuweVersie), sender, e) : Exit Sub
         ' "%ver" takes the new version number and "%nl" a line break.
         If MessageBox.Show(Me, tl.Waarde("nvb", "%ver", e.Versie, "%nl", vbCrLf), prog, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then RaiseEvent NieuweURL(upd.DownloadURL)
     End Sub
     Private Sub phi_UpdateVoltooid() Handles phi.UpdateVoltooid
-        If Me.InvokeRequired Then Me.Invoke(New clsphi.UpdateVoltooidEventHandler(AddressOf phi_UpdateVoltooid)) : Exit Sub
+        If Threading.Thread.CurrentThread IsNot venster Then Me.BeginInvoke(New clsphi.UpdateVoltooidEventHandler(AddressOf phi_UpdateVoltooid)) : Exit Sub
         MessageBox.Show(Me, tl.Waarde("updv"), prog, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 

@@ -244,11 +244,12 @@ Public Class BrowserTests
     <Fact>
     Sub StatusbalkVoortgangEnWebsite()
         Dim venster As FrmUnite = OpenVenster()
-        venster.cmbURL.Text = "www.unite-browser.example"
-        venster.knpGa.PerformClick()
-        Wacht(Function() Browser(venster).axw.Busy)
-        Assert.Equal("Bezig met openen...", venster.sbpInfo.Text)
-        Geladen(venster)
+        ' What the status bar shows each time the page's status text changes: this handler runs
+        ' after the program's.
+        Dim teksten As New List(Of String)
+        AddHandler Browser(venster).axw.StatusTextChange, Sub() teksten.Add(venster.sbpInfo.Text)
+        Ga(venster, "www.unite-browser.example")
+        Assert.Equal({"Bezig met openen...", ""}, teksten)
         Assert.Equal(100, venster.pbVoortgang.Value)
         Systeem.OFI = 1
         KlikPaneel(venster.SBBrowser, venster.sbpRENVOBEX, MouseButtons.Left, 2)

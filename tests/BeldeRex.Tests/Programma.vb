@@ -8,9 +8,10 @@ Imports Xunit
 ''' </summary>
 Module Programma
     ''' <summary>
-    ''' As the program starts: with nieuw, as on a first start (no settings, no data files).
+    ''' As the program starts: with nieuw, as on a first start (no settings, no data files); with
+    ''' laden, a Load handler that runs after the program's own.
     ''' </summary>
-    Function OpenVenster(Optional ByVal url As String = "", Optional ByVal nieuw As Boolean = True, Optional ByVal updates As Boolean = False) As FrmUnite
+    Function OpenVenster(Optional ByVal url As String = "", Optional ByVal nieuw As Boolean = True, Optional ByVal updates As Boolean = False, Optional ByVal laden As EventHandler = Nothing) As FrmUnite
         If nieuw Then
             Try
                 Systeem.reg.WisInstelling(BeldeRex.Register.regtypes.CurrentUser, "SOFTWARE\BeldeRex", "Unite.RENVOBEX")
@@ -33,6 +34,7 @@ Module Programma
         venster.ZetTaal()
         venster.zoekbalk()
         If url = "" Then venster.nieuweBrowser() Else venster.nieuweBrowser(url)
+        If laden IsNot Nothing Then AddHandler venster.Load, laden
         venster.Show()
         Geladen(venster)
         Return venster

@@ -174,7 +174,14 @@ Public Class ProgrammaTests
     <Fact>
     Sub NieuweVersieOpDeUpdateserver()
         Dim melding As Func(Of String) = Bericht("No")
-        Dim venster As FrmUnite = OpenVenster(updates:=True)
+        ' The window's thread stays in Load until the answer has come (a box is open) or 5 seconds
+        ' have passed, so the answer arrives while the window is still being created.
+        Dim venster As FrmUnite = OpenVenster(updates:=True, laden:=Sub()
+                                                                       Dim tot As Date = Date.Now.AddSeconds(5)
+                                                                       Do Until Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType().Name = "MessageBoxForm") OrElse Date.Now > tot
+                                                                           Threading.Thread.Sleep(10)
+                                                                       Loop
+                                                                   End Sub)
         Wacht(Function() melding() IsNot Nothing)
         Assert.Contains("Versie 3.0.0.0 is beschikbaar.", melding())
         Dim vraag As Func(Of String) = Bericht("Yes")
