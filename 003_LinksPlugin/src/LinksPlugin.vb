@@ -22,7 +22,7 @@ Public Class LinksPlugin
         Dim fn As String = "links.php"
         Dim i As Integer = FreeFile()
         Dim p As String
-        p = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache) & "links.mse"
+        p = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.InternetCache), "links.mse")
         If sort Then
             wc.DownloadFile(urlbase & fn & "?gob" _
                 , p)

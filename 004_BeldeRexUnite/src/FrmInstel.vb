@@ -60,6 +60,8 @@ Public Class FrmInstel
 
     Private Sub FrmInstel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtThuis.Text = thuis
+        ' Only edits after loading count as unsaved.
+        opgeslagen = True
         chkPB.Checked = pb
         chkNWB.Checked = _nwb
         chkZBV.Checked = _zbv
@@ -114,8 +116,6 @@ Public Class FrmInstel
 
 
     Private Sub FrmInstel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        opgeslagen = True
-
         With e.Graphics
             Dim Sleep As New LinearGradientBrush(ClientRectangle, System.Drawing.Color.Gold, Color.Black, LinearGradientMode.Vertical)
             Dim r As New Rectangle
@@ -127,7 +127,10 @@ Public Class FrmInstel
             ' 237) for a height of 247. Rotating by 270 degrees then makes the title run upward.
             .TranslateTransform(2, ClientSize.Height - 10)
             .RotateTransform(270)
-            .DrawString(Text, New Font("Verdana", 10, FontStyle.Bold), Brushes.White, 0, 0)
+            Dim letter As New Font("Verdana", 10, FontStyle.Bold)
+            .DrawString(Text, letter, Brushes.White, 0, 0)
+            letter.Dispose()
+            Sleep.Dispose()
         End With
     End Sub
 

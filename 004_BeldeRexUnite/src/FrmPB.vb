@@ -93,7 +93,10 @@ Public Class FrmPB
             ' 25-pixel strip to draw the title upward.
             .TranslateTransform(2, ClientSize.Height - 10)
             .RotateTransform(270)
-            .DrawString(Text, New Font("Verdana", 10, FontStyle.Bold), Brushes.White, 0, 0)
+            Dim letter As New Font("Verdana", 10, FontStyle.Bold)
+            .DrawString(Text, letter, Brushes.White, 0, 0)
+            letter.Dispose()
+            p_rgb.Dispose()
         End With
     End Sub
 

@@ -111,10 +111,12 @@ Public Class FrmPlugIns
     End Sub
 
     Private Sub cbbStartmode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbbStartmode.SelectedIndexChanged
-        Dim huidigInfItem As PluginInformatie = Plugins.GeefItem(lvPlugins.SelectedItems(0).Index)
-        ' The combo item order (ha, aut, uit) must match the startMode values, because the index
-        ' is cast directly to the enum.
-        huidigInfItem.StartType = CType(cbbStartmode.SelectedIndex, clPluginLader.startMode)
+        If (lvPlugins.SelectedItems.Count <> 0) Then
+            Dim huidigInfItem As PluginInformatie = Plugins.GeefItem(lvPlugins.SelectedItems(0).Index)
+            ' The combo item order (ha, aut, uit) must match the startMode values, because the
+            ' index is cast directly to the enum.
+            huidigInfItem.StartType = CType(cbbStartmode.SelectedIndex, clPluginLader.startMode)
+        End If
     End Sub
 
     Private Sub FrmPlugIns_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing

@@ -30,11 +30,17 @@ Public Class FrmSource
 
 		sl = New System.Net.WebClient
 		wg = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache)
-		wg &= Environment.TickCount & ".html"
+		wg = System.IO.Path.Combine(wg, Environment.TickCount & ".html")
 
 		tw = FreeFile()
 
-		sl.DownloadFile(url, wg)
+		Try
+			sl.DownloadFile(url, wg)
+		Catch ex As Exception
+			' An address that cannot be fetched is reported in the label, not on this thread.
+			venster.Post(Sub(s) lblURL.Text = tl.Waarde("fout") & ": " & ex.Message, Nothing)
+			Exit Sub
+		End Try
 
 		FileOpen(tw, wg, OpenMode.Input)
 

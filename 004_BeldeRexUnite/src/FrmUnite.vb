@@ -358,7 +358,8 @@ Public Class FrmUnite
     End Sub
     Private Sub mnPopupB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnPopupB.Click
         popupblocker()
-        If ucInf Is Nothing Then Exit Sub
+        ' A phishing notice has no context menu.
+        If ucInf Is Nothing OrElse ucInf.ContextMenu Is Nothing Then Exit Sub
         ' Items 0 and 1 are the toggle and temporarily-disable entries, in the order mnPB adds
         ' them.
         ucInf.ContextMenu.MenuItems(0).Checked = pb
@@ -387,7 +388,7 @@ Public Class FrmUnite
     End Sub
     Private Sub knpGa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles knpGa.Click
         Dim si As String = tl.Waarde("br") & ":"
-        Dim cmd As String = LCase(Microsoft.VisualBasic.Left(cmbURL.Text, 8))
+        Dim cmd As String = LCase(Microsoft.VisualBasic.Left(cmbURL.Text, si.Length))
         Dim t As String = zk.zoekkey(cmbURL.Text)
         ' Browser commands take precedence over search keywords, and both over a plain address.
         If cmd = si Then

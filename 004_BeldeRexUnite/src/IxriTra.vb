@@ -213,6 +213,8 @@ Public Class FavIcon
             If InStr(link, "icon") > 0 Then
                 Dim tmp3, tmp4 As Integer
                 tmp3 = InStr(link, "href=") + 5
+                ' Only an .ico address is used; any other icon counts as none.
+                If InStr(tmp3, link, ".ico") = 0 Then Return ""
                 tmp4 = InStr(tmp3, link, ".ico") + 3
                 ' tmp3 points at the quote after "href=", which Right drops. For <link rel="icon"
                 ' href="/a.ico">, tmp3 is 23 and tmp4 is 29, giving the six characters "/a.ico".

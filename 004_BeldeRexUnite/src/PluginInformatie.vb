@@ -31,28 +31,30 @@ Public Class clPluginLader
                 Dim a As Integer, t As Type, ass As Assembly, I As IPlugin
                 For a = 0 To Bestanden.Length - 1
                     ' Every type in every DLL is created once just to test for IPlugin. Types
-                    ' without a usable parameterless constructor throw and are skipped. An error
-                    ' from loading or listing an assembly ends the whole scan, because the outer
-                    ' catch wraps the loop.
-                    ass = Assembly.LoadFile(Bestanden(a))
-                    For Each t In ass.GetTypes
-                        Try
-                            Dim cplugin As Object = Activator.CreateInstance(t)
-                            If TypeOf cplugin Is IPlugin Then
-                                I = cplugin
-                                Dim P As New PluginInformatie
-                                AddHandler P.handleEvent, AddressOf URLEvent
-                                P.Object = I
-                                P.Bestand = Bestanden(a)
-                                ' The assembly full name and the class name together are the key
-                                ' matched against lines in plugins.renvobex.
-                                P.Assembly = ass.FullName
-                                P.ClassName = t.Name
-                                Plugins.Add(P)
-                            End If
-                        Catch ex As Exception
-                        End Try
-                    Next
+                    ' without a usable parameterless constructor throw and are skipped, and so is a
+                    ' DLL that cannot be loaded or listed; the next DLL is still scanned.
+                    Try
+                        ass = Assembly.LoadFile(Bestanden(a))
+                        For Each t In ass.GetTypes
+                            Try
+                                Dim cplugin As Object = Activator.CreateInstance(t)
+                                If TypeOf cplugin Is IPlugin Then
+                                    I = cplugin
+                                    Dim P As New PluginInformatie
+                                    AddHandler P.handleEvent, AddressOf URLEvent
+                                    P.Object = I
+                                    P.Bestand = Bestanden(a)
+                                    ' The assembly full name and the class name together are the key
+                                    ' matched against lines in plugins.renvobex.
+                                    P.Assembly = ass.FullName
+                                    P.ClassName = t.Name
+                                    Plugins.Add(P)
+                                End If
+                            Catch ex As Exception
+                            End Try
+                        Next
+                    Catch ex As Exception
+                    End Try
                 Next
             End If
         Catch ex As Exception

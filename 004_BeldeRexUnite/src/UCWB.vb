@@ -105,10 +105,11 @@ Public Class UCWB
             ' Maximum is set before Value because a ProgressBar throws when Value is above
             ' Maximum.
             host.pbVoortgang.Maximum = e.progressMax
-            host.pbVoortgang.Value = e.progress
+            ' A finished load reports -1, which the bar shows as 0.
+            host.pbVoortgang.Value = Math.Max(e.progress, 0)
             ' Kept so the bar can be restored when this tab is selected again. These values are
             ' only updated while the tab is selected.
-            Me.voortgang = e.progress
+            Me.voortgang = Math.Max(e.progress, 0)
             Me.vmax = e.progressMax
         End If
         Me.ZetTitel()
@@ -167,7 +168,7 @@ Public Class UCWB
                 End If
             End If
 
-            If tc.ShowToolTips Then
+            If tc.ShowToolTips AndAlso axw.Document IsNot Nothing Then
                 Me.Tab.ToolTipText = __titel & " (" & Me.axw.Document.location.href & ")"
             End If
             If tc.SelectedTab Is Me.Tab Then
@@ -426,10 +427,11 @@ Public Class UCWB
     End Sub
 
     Private Sub axw_CommandStateChange(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_CommandStateChangeEvent) Handles axw.CommandStateChange
+        ' Command 1 is forward and 2 is back, kept also while the tab is hidden. Other commands only
+        ' re-apply the stored states.
+        If e.command = 1 Then Me.volgende = e.enable
+        If e.command = 2 Then Me.vorige = e.enable
         If tc.SelectedTab Is Me.Tab Then
-            ' Command 1 is forward and 2 is back. Other commands only re-apply the stored states.
-            If e.command = 1 Then Me.volgende = e.enable
-            If e.command = 2 Then Me.vorige = e.enable
             host.tbbVorige.Enabled = Me.vorige
             host.tbbVolgende.Enabled = Me.volgende
         End If
@@ -475,6 +477,7 @@ Public Class UCWB
     End Function
 
     Private Sub host_NieuweTabURL(ByVal url As String) Handles host.NieuweTabURL
+        If tc.SelectedTab IsNot Tab Then Exit Sub
         host.nieuweBrowser(url)
     End Sub
 

@@ -71,14 +71,24 @@ Public Class clsUpdate
     Private Sub Controleer()
         Dim wc As New Net.WebClient
         Dim l As Integer = FreeFile()
-        wc.DownloadFile(_c, _pad & "\tmp.mse")
-        FileOpen(l, _pad & "\tmp.mse", OpenMode.Input, OpenAccess.Read)
         Dim v As String
-        v = LineInput(l)
-        FileClose(l)
+        Dim nieuwer As Boolean
+        Try
+            wc.DownloadFile(_c, _pad & "\tmp.mse")
+            FileOpen(l, _pad & "\tmp.mse", OpenMode.Input, OpenAccess.Read)
+            v = LineInput(l)
+            ' Compared part by part as numbers, so 10.0 is newer than 9.0. A suffix such as "+abc"
+            ' after the numbers is left out.
+            nieuwer = New Version(Text.RegularExpressions.Regex.Match(_hv, "^[\d.]+").Value) < New Version(Text.RegularExpressions.Regex.Match(v, "^[\d.]+").Value)
+        Catch
+            ' Without a version from the update server there is nothing to report.
+            Exit Sub
+        Finally
+            FileClose(l)
+        End Try
         IO.File.Delete(_pad & "\tmp.mse")
 
-        If _hv < v Then
+        If nieuwer Then
             RaiseEvent NieuweVersie(Me, New NieuweVersieEventArgs(v))
         ElseIf Not _ops Then
             RaiseEvent GeenNieuweVersie(Me, New EventArgs)

@@ -66,8 +66,15 @@ Public Class clsphi
     ''' </summary>
     Private Sub UpdatePHI()
         Dim wc As New Net.WebClient
-        If IO.File.Exists(bestand(onderdeel.phising)) Then IO.File.Delete(bestand(onderdeel.phising))
-        wc.DownloadFile(listurl, bestand(onderdeel.phising))
+        Try
+            If IO.File.Exists(bestand(onderdeel.phising)) Then IO.File.Delete(bestand(onderdeel.phising))
+            wc.DownloadFile(listurl, bestand(onderdeel.phising))
+        Catch
+            ' Without the list no address is flagged until an update succeeds; nothing is thrown
+            ' on this thread.
+            start = False
+            Exit Sub
+        End Try
         inlezen()
         If Not start Then
             RaiseEvent UpdateVoltooid()

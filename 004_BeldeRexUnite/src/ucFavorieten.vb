@@ -34,11 +34,11 @@ Partial Public Class ucFavorieten
             ReDim Preserve url(i)
 
             Dim data As String() = New String(1) {}
-            ' Each line is "name;address"; only the first two fields are kept.
+            ' Each line is "name;address". The address is the last field, so a name may hold ";".
             data = Split(LineInput(1), ";")
 
-            naam(i) = data(0)
-            url(i) = data(1)
+            naam(i) = String.Join(";", data, 0, UBound(data))
+            url(i) = data(UBound(data))
         End While
         Try
             For index = 0 To naam.Length - 1
@@ -309,11 +309,12 @@ Partial Public Class ucFavorieten
     Private Sub mnBw_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnBw.Click
         Dim _naam As String = lvF.SelectedItems(0).SubItems(0).Text
         Dim _url As String = lvF.SelectedItems(0).SubItems(1).Text
+        Dim index As Integer = lvF.SelectedItems(0).Index
 
         If FrmFT.Weergeven(_naam, _url, Me, False, True) = Windows.Forms.DialogResult.OK Then
-            ' Name and address are each looked up by their first match in their own array.
-            naam(Array.IndexOf(naam, _naam)) = FrmFT.Titel
-            url(Array.IndexOf(url, _url)) = FrmFT.URL
+            ' The rows are in the order of the arrays, so the selected row's index is the bookmark.
+            naam(index) = FrmFT.Titel
+            url(index) = FrmFT.URL
             opslaan()
         End If
     End Sub

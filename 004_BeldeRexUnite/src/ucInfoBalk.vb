@@ -19,10 +19,11 @@ Public Class ucInfoBalk
         Me.lblInfo.Text = info
         Me.lblInfo.ForeColor = tekstkleur
         Me.BackColor = achtergrond
-        ' The close icon is only ever hidden here, never shown again, so it stays hidden after any
-        ' later call.
+        ' The close icon is shown or hidden on every call.
         If Sluitknop = False Then
             Me.pcbInfo.Visible = False
+        Else
+            Me.pcbInfo.Visible = True
         End If
     End Sub
 #End Region

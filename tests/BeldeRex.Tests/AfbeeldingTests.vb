@@ -16,6 +16,7 @@ Public Class AfbeeldingTests
         Dim a As New BeldeRex.Afbeelding.afbeelding
         Dim scherm As String = Screen.PrimaryScreen.Bounds.Width & "x" & Screen.PrimaryScreen.Bounds.Height
         Assert.Equal("Schermresolutie:" & vbNewLine & scherm & vbNewLine & vbNewLine & "Er is geen afbeelding geopend!", a.resoluite(resolutiemodus.beide))
+        Assert.Equal("Er is geen afbeelding geopend!", a.resoluite(resolutiemodus.afbeelding))
         a.bestand = MaakBmp(NieuweMap(), 20, 10)
         Assert.Equal("Afbeeldingsresolutie:" & vbNewLine & "20x10", a.resoluite(resolutiemodus.afbeelding))
         Assert.False(a.ResVergelijk())

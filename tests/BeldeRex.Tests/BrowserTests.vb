@@ -61,6 +61,8 @@ Public Class BrowserTests
         Commando(venster, "unite:onbekend")
         Geladen(venster)
         Assert.Contains("fout_nl.htm?fout=BR001", Browser(venster).axw.LocationURL)
+        ' The error page was not typed, so it is not kept in the address list.
+        Assert.DoesNotContain(venster.cmbURL.Items.Cast(Of String), Function(a) a.Contains("fout_"))
         Beantwoord("FrmOver", Sub(f) f.Close())
         Commando(venster, "unite:about")
         Assert.Empty(Application.OpenForms.OfType(Of FrmOver))
@@ -153,6 +155,9 @@ Public Class BrowserTests
         Ga(venster, "http://forum.unite-browser.example/")
         Assert.NotEqual(icoon, Browser(venster).Tab.ImageIndex)
         Assert.True(Browser(venster).Tab.ImageIndex > 0)
+        ' An icon that is no .ico file: the default icon.
+        Ga(venster, "http://www.homepage.example/png.html")
+        Assert.Equal(0, Browser(venster).Tab.ImageIndex)
         Ga(venster, "http://www.homepage.example/lang.html")
         Assert.Equal("Een pagina met een heel erg la...", venster.tcBrowser.SelectedTab.Text)
         Systeem._nwb = True
@@ -251,6 +256,9 @@ Public Class BrowserTests
         Ga(venster, "www.unite-browser.example")
         Assert.Equal({"Bezig met openen...", ""}, teksten)
         Assert.Equal(100, venster.pbVoortgang.Value)
+        ' The browser control ends a load with progress -1.
+        Voortgang(Browser(venster).axw, -1, 100)
+        Assert.Equal(0, venster.pbVoortgang.Value)
         Systeem.OFI = 1
         KlikPaneel(venster.SBBrowser, venster.sbpRENVOBEX, MouseButtons.Left, 2)
         Wacht(Function() venster.tcBrowser.TabCount = 2)
@@ -316,6 +324,14 @@ Public Class BrowserTests
         bron.ctmKopie.PerformClick()
         Assert.Equal("<html>", Clipboard.GetText())
         bron.Close()
+        ' The network fails during the download.
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
+        venster.mnBW.PerformClick()
+        Dim zonder As FrmSource = Application.OpenForms.OfType(Of FrmSource).Single()
+        Wacht(Function() zonder.lblURL.Text.StartsWith("Fout: "))
+        Net.WebRequest.DefaultWebProxy = proxy
+        zonder.Close()
         venster.Dispose()
     End Sub
 End Class

@@ -35,7 +35,10 @@ Public Class ControlsTests
         Assert.False(c.Controleer("http://drie.example/"))
         c.BestandOpslaan()
         Assert.Equal({"http://www.een.example/", "http://twee.example/", "http://drie.example/"}, File.ReadAllLines(bestand))
-        Dim f As Form = OpFormulier(c)
+        ' On a panel, not on the form itself.
+        Dim paneel As New Panel
+        paneel.Controls.Add(c)
+        Dim f As Form = OpFormulier(paneel)
         f.ActiveControl = c
         c.Text = "www.een"
         Assert.Equal("http://www.een.example/", c.Text)
@@ -117,7 +120,8 @@ Public Class ControlsTests
         b.Weergave = Bladerbox.WeergaveType.GroteIconen
         Assert.Equal(32, lv.LargeImageList.ImageSize.Width)
         Assert.Equal(4, lv.Items.Count)
-        Dim alles As New Bladerbox With {.MapIcoonKlein = New Bitmap(16, 16), .MapIcoonGroot = New Bitmap(32, 32)}
+        ' No folder icons and no filter: the defaults.
+        Dim alles As New Bladerbox
         OpFormulier(alles)
         alles.openmap(map)
         Assert.Equal(5, CType(alles.Controls(0), ListView).Items.Count)

@@ -12,23 +12,30 @@ Public Class ProgrammaTests
         KlikKnop(f.tbF, f.tbbNieuw)
         Ga(venster, "www.unite-browser.example")
         Dim toevoegen As Func(Of Form) = Beantwoord("FrmFT", Sub(ft)
-                                                             CType(ft, FrmFT).txtTitel.Text = "Website"
+                                                             CType(ft, FrmFT).txtTitel.Text = "Web;site"
                                                              Klik(ft, "Toevoegen")
                                                          End Sub)
         f.mnNieuwe.PerformClick()
         Assert.True(toevoegen().IsDisposed)
-        Assert.Equal({"BeldeRex startpagina;http://www.homepage.example", "Website;http://www.unite-browser.example"}, File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.favorieten)))
+        Assert.Equal({"BeldeRex startpagina;http://www.homepage.example", "Web;site;http://www.unite-browser.example"}, File.ReadAllLines(Systeem.bestand(Systeem.onderdeel.favorieten)))
         f.lvF.Items(1).Selected = True
         KlikKnop(f.tbF, f.tbbOmhoog)
-        Assert.Equal("Website", f.lvF.Items(0).Text)
+        Assert.Equal("Web;site", f.lvF.Items(0).Text)
         KlikKnop(f.tbF, f.tbbOmlaag)
-        Assert.Equal("Website", f.lvF.Items(1).Text)
+        Assert.Equal("Web;site", f.lvF.Items(1).Text)
+        ' Two bookmarks of the same name; the second is edited.
+        Beantwoord("FrmFT", Sub(ft)
+                                CType(ft, FrmFT).txtTitel.Text = "BeldeRex startpagina"
+                                Klik(ft, "Bewerken")
+                            End Sub)
+        f.mnBw.PerformClick()
+        f.lvF.Items(1).Selected = True
         Beantwoord("FrmFT", Sub(ft)
                                 CType(ft, FrmFT).txtTitel.Text = "Site"
                                 Klik(ft, "Bewerken")
                             End Sub)
         f.mnBw.PerformClick()
-        Assert.Equal("Site", f.lvF.Items(1).Text)
+        Assert.Equal({"BeldeRex startpagina", "Site"}, f.lvF.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Systeem.OFI = 1
         f.lvF.Items(0).Selected = True
         Roep(f.lvF, "OnItemActivate", EventArgs.Empty)
@@ -93,6 +100,8 @@ Public Class ProgrammaTests
                                                                    Assert.Equal("about:blank", i.txtThuis.Text)
                                                                    i.knpStandaard.PerformClick()
                                                                    i.txtThuis.Text = "http://www.unite-browser.example/"
+                                                                   ' The dialog is painted again before OK.
+                                                                   i.Refresh()
                                                                    i.chkPB.Checked = False
                                                                    i.chkNWB.Checked = True
                                                                    i.chkZBV.Checked = True
@@ -188,15 +197,23 @@ Public Class ProgrammaTests
         venster.mnCV.PerformClick()
         Wacht(Function() Browser(venster).axw.LocationURL = "http://updates.example/unite")
         Assert.Contains("Wilt u de downloadpagina openen?", vraag())
-        Dim upd As New clsUpdate(Systeem.AppPad(), "9.0.0.0")
-        Dim geen As Integer
+        Dim upd As New clsUpdate(Systeem.AppPad(), "10.0.0.0")
+        Dim geen, nieuw As Integer
         AddHandler upd.GeenNieuweVersie, Sub() geen += 1
+        AddHandler upd.NieuweVersie, Sub() nieuw += 1
         upd.ControleerNu(False)
         Wacht(Function() geen = 1)
         upd.ControleerNu(True)
         Dim einde As Date = Date.Now.AddSeconds(2)
         Wacht(Function() Date.Now > einde)
-        Assert.Equal(1, geen)
+        ' Without a network: the update server cannot be reached.
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
+        upd.ControleerNu(False)
+        einde = Date.Now.AddSeconds(2)
+        Wacht(Function() Date.Now > einde)
+        Net.WebRequest.DefaultWebProxy = proxy
+        Assert.Equal({1, 0}, {geen, nieuw})
         venster.Dispose()
     End Sub
 
@@ -206,6 +223,9 @@ Public Class ProgrammaTests
         Ga(venster, "www.phishing.example")
         Assert.True(venster.infb)
         Assert.Equal("Waarschuwing: deze website staat op de lijst van phishingsites!", venster.ucInf.lblInfo.Text)
+        venster.mnPopupB.PerformClick()
+        venster.mnPopupB.PerformClick()
+        Assert.True(Systeem.pb)
         Dim klaar As Func(Of String) = Bericht("OK")
         venster.mnPhiUpdate.PerformClick()
         Wacht(Function() klaar() IsNot Nothing)
@@ -215,13 +235,29 @@ Public Class ProgrammaTests
         Wacht(Function() Browser(venster).axw.LocationURL = "http://phi.updates.example/?rap=www.phishing.example&ln=nl")
         Geladen(venster)
         Assert.Equal("Gemeld", venster.tcBrowser.SelectedTab.Text)
+        ' A start without a network: the list cannot be downloaded.
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
+        Dim zonderLijst As New clsphi
+        Dim einde As Date = Date.Now.AddSeconds(2)
+        Wacht(Function() Date.Now > einde)
+        Net.WebRequest.DefaultWebProxy = proxy
+        Assert.True(zonderLijst.CheckURL("http://www.phishing.example/"))
         venster.Dispose()
     End Sub
 
     <Fact>
     Sub PluginsStartenStoppenEnStartmodus()
         Systeem.reg.InstellingOpslaan(BeldeRex.Register.regtypes.LocalMachine, "SOFTWARE\BeldeRex\Unite.MSE\LinksPlugin", "sort", "True")
+        ' DLLs that are no assemblies, one of them listed before the plug-in.
+        Dim plugins As String = Path.Combine(Systeem.AppPad(), "plugins")
+        Dim kapot As New List(Of String)
+        Do While Path.GetFileName(Directory.GetFiles(plugins, "*.dll")(0)) = "LinksPlugin.dll"
+            kapot.Add(Path.Combine(plugins, "Kapot" & kapot.Count & ".dll"))
+            File.WriteAllText(kapot.Last(), "geen assembly")
+        Loop
         Dim venster As FrmUnite = OpenVenster()
+        kapot.ForEach(AddressOf File.Delete)
         Popup(venster.mnPlins)
         Assert.Equal("(geen plug-ins)", venster.mnPlins.MenuItems(2).Text)
         Dim dialoog As Func(Of Form) = Beantwoord("FrmPlugIns", Sub(f)
@@ -229,6 +265,9 @@ Public Class ProgrammaTests
                                                                     Dim item As ListViewItem = p.lvPlugins.Items(0)
                                                                     Assert.Equal({"MSE Web Links", "Handmatig", "©BeldeRex®"}, {item.Text, item.SubItems(1).Text, item.SubItems(3).Text})
                                                                     Assert.EndsWith("LinksPlugin.dll", item.SubItems(2).Text)
+                                                                    ' A start mode picked while no plug-in is selected.
+                                                                    item.Selected = False
+                                                                    p.cbbStartmode.SelectedIndex = 2
                                                                     item.Selected = True
                                                                     Assert.True(p.knpStart.Enabled)
                                                                     p.knpStart.PerformClick()

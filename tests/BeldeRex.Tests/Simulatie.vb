@@ -41,4 +41,12 @@ Module Simulatie
         handler.DynamicInvoke(axw, e)
         Return e
     End Function
+
+    ''' <summary>
+    ''' The browser control reports how far its load is.
+    ''' </summary>
+    Sub Voortgang(ByVal axw As AxSHDocVw.AxWebBrowser, ByVal voortgang As Integer, ByVal maximum As Integer)
+        Dim handler As [Delegate] = CType(GetType(AxSHDocVw.AxWebBrowser).GetField("ProgressChangeEvent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(axw), [Delegate])
+        handler.DynamicInvoke(axw, New AxSHDocVw.DWebBrowserEvents2_ProgressChangeEvent(voortgang, maximum))
+    End Sub
 End Module

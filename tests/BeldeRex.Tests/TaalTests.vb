@@ -22,6 +22,9 @@ Public Class TaalTests
     <Fact>
     Sub LeestOpzoekenEnVervangen()
         Dim map As String = MaakTalen()
+        Dim kapot As String = Path.Combine(map, "Talen", "kapot.csv")
+        File.WriteAllLines(kapot, {"zonder scheidingsteken"})
+        Assert.ThrowsAny(Of Exception)(Function() New CLSTaal(kapot, map))
         Dim tl As New CLSTaal(map & "\Talen\nl.csv", map)
         Assert.Equal("Hallo %n", tl.Waarde("TITEL"))
         Assert.Equal("Wereld", tl.Waarde("naam"))
@@ -36,17 +39,20 @@ Public Class TaalTests
     <Fact>
     Sub ZoektEnWisseltTaal()
         Dim map As String = MaakTalen()
-        Dim tl As New CLSTaal(map & "\Talen\nl.csv", map, Me)
+        Directory.Move(Path.Combine(map, "Talen"), Path.Combine(map, "Lang"))
+        ' No file yet, and a folder of another name than Talen.
+        Dim tl As New CLSTaal("", map, "Lang", Me)
         Dim nieuw As Integer
         AddHandler tl.NieuwBestand, Sub() nieuw += 1
         Dim talen As String() = tl.zoekTalen()
         Array.Sort(talen)
         Assert.Equal({"en", "nl"}, talen)
+        tl.VanTaalNaam("nl")
         Assert.Equal("nl", tl.Huidig())
         tl.VanTaalNaam("en")
         Assert.Equal("en", tl.Huidig())
         Assert.Equal("Hello %n", tl.Waarde("Titel"))
-        Assert.Equal(1, nieuw)
-        Assert.Equal(1, gezet)
+        Assert.Equal(2, nieuw)
+        Assert.Equal(2, gezet)
     End Sub
 End Class

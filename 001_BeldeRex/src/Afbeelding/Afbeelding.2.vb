@@ -101,9 +101,9 @@ Public Class afbAchtergrond
     ''' bn or no afb, shows the Dutch message box and returns 0.
     ''' </summary>
     Public Function WindowsAchtergrond(ByVal optie As openen, Optional ByVal bn As String = "") As Integer
+        Dim afbeelding As Bitmap
         Try
             Dim ret As Integer
-            Dim afbeelding As Bitmap
             Select Case optie
                 Case openen.UitBestand
                     If bn <> "" Then
@@ -122,6 +122,7 @@ Public Class afbAchtergrond
             afbeelding.Dispose()
             Return ret
         Catch
+            If afbeelding IsNot Nothing Then afbeelding.Dispose()
             MessageBox.Show("Het gekozen bestand is géén geldige afbeelding!", programma & " - Fout", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -137,6 +138,7 @@ Public Class afbAchtergrond
         Try
             Return reg.InstellingOpenen(Register.regtypes.CurrentUser, "Control Panel\Desktop", "Wallpaper", "")
         Catch
+            Return ""
         End Try
     End Function
 End Class

@@ -16,9 +16,9 @@ Public Class afbeelding
             Return p_afb
         End Get
         Set(ByVal value As Image)
-            ' A clone is stored, so the caller may dispose its own image afterwards; setting
-            ' Nothing throws.
-            p_afb = value.Clone
+            ' A clone is stored, so the caller may dispose its own image afterwards; Nothing
+            ' means no image.
+            p_afb = If(value Is Nothing, Nothing, value.Clone)
         End Set
     End Property
 
@@ -27,9 +27,11 @@ Public Class afbeelding
             Return p_best
         End Get
         Set(ByVal value As String)
+            ' The name is stored after reading, because inlezen falls back to the current file.
+            Dim gelezen As Image = inlezen(value)
+            afb = gelezen
+            If gelezen IsNot Nothing Then gelezen.Dispose()
             p_best = value
-            ' The name is stored first because inlezen falls back to bestand.
-            afb = inlezen(value)
         End Set
     End Property
 
@@ -78,7 +80,9 @@ Public Class afbeelding
         Select Case rm
             Case resolutiemodus.afbeelding
                 ' Always reloads the image, from best or from the current file.
-                afb = inlezen(best)
+                Dim gelezen As Image = inlezen(best)
+                afb = gelezen
+                If gelezen IsNot Nothing Then gelezen.Dispose()
                 Return ar()
             Case resolutiemodus.scherm
                 Return sr()

@@ -80,9 +80,9 @@ Public NotInheritable Class berekeningen
             Case Else
                 Throw New Exception("Geen (correcte) bewerking geselecteerd!")
         End Select
-        If CStr(getal) = "Infinity" Then
+        If Double.IsPositiveInfinity(getal) Then
             Throw New Exception("Het getal is te groot!")
-        ElseIf CStr(getal) = "-Infinity" Then
+        ElseIf Double.IsNegativeInfinity(getal) Then
             Throw New Exception("Het getal is te klein!")
         End If
         Return getal

@@ -209,7 +209,8 @@ Namespace Controls
         End Sub
         Public Sub omhoog()
             Try
-                If InStr(pad, "\") = 0 Then
+                ' _pad has no trailing separator, so a drive root such as "C:" holds none.
+                If InStr(_pad, "\") = 0 And InStr(_pad, "/") = 0 Then
                     Throw New Exception("Hoofdmap")
                 End If
                 ' Cuts off the last path segment. "C:\Data\Foto" becomes "C:\Data\", and "C:\Data"
@@ -288,12 +289,12 @@ Namespace Controls
             Dim i As Integer
             Try
                 ' Image index 0 must be the folder icon, because ".." and every folder item use
-                ' index 0.
+                ' index 0. Without a folder icon a blank image keeps that place.
                 _icoontjes.Images.Clear()
                 If _wt = WeergaveType.KleineIconen Or _wt = WeergaveType.Lijst Then
-                    _icoontjes.Images.Add(_mapicoonkl)
+                    _icoontjes.Images.Add(If(_mapicoonkl, New Bitmap(16, 16)))
                 Else
-                    _icoontjes.Images.Add(_mapicoongr)
+                    _icoontjes.Images.Add(If(_mapicoongr, New Bitmap(32, 32)))
                 End If
                 lv.Items.Clear()
                 ' The ".." entry is only added away from a drive root, and only when OmhoogKnop is

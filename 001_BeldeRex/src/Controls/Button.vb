@@ -53,7 +53,7 @@ Namespace Controls
         ''' Retrieves version information for a DLL.
         ''' </summary>
         <Runtime.InteropServices.DllImport("Comctl32.dll", _
-            CallingConvention:=Runtime.InteropServices.CallingConvention.Cdecl)> _
+            CallingConvention:=Runtime.InteropServices.CallingConvention.StdCall)> _
         Private Shared Function DllGetVersion(ByRef pdvi As DLLVERSIONINFO) As Integer
         End Function
 
@@ -62,7 +62,7 @@ Namespace Controls
         ''' </summary>
         ''' <remarks>Only one visual style can be active at a time.</remarks>
         <Runtime.InteropServices.DllImport("UxTheme.dll", _
-            CallingConvention:=Runtime.InteropServices.CallingConvention.Cdecl)> _
+            CallingConvention:=Runtime.InteropServices.CallingConvention.StdCall)> _
         Private Shared Function IsAppThemed() As Boolean
         End Function
 
@@ -71,7 +71,7 @@ Namespace Controls
         ''' </summary>
         <Runtime.InteropServices.DllImport("UxTheme.dll", _
            CharSet:=Runtime.InteropServices.CharSet.Unicode, _
-            CallingConvention:=Runtime.InteropServices.CallingConvention.Cdecl)> _
+            CallingConvention:=Runtime.InteropServices.CallingConvention.StdCall)> _
         Private Shared Function OpenThemeData(ByVal hwnd As IntPtr, ByVal pszClassList As String) As IntPtr
         End Function
 
@@ -80,7 +80,7 @@ Namespace Controls
         ''' </summary>
         ''' <remarks>This should be called for every OpenThemeData call that succeeds to prevent resource leaks.</remarks>
         <Runtime.InteropServices.DllImport("UxTheme.dll", _
-            CallingConvention:=Runtime.InteropServices.CallingConvention.Cdecl)> _
+            CallingConvention:=Runtime.InteropServices.CallingConvention.StdCall)> _
         Private Shared Function CloseThemeData(ByVal hTheme As IntPtr) As Integer
         End Function
 
@@ -94,12 +94,12 @@ Namespace Controls
         ''' <param name="pRect">The rectangle, in logical coordinates, in which the background image is drawn.</param>
         ''' <param name="pClipRect"> The optional rectangle used for clipping the drawing of the background image. Only that portion of the background that intersects with this rectangle will be drawn.</param>
         <Runtime.InteropServices.DllImport("UxTheme.dll", _
-         CallingConvention:=Runtime.InteropServices.CallingConvention.Cdecl)> _
+         CallingConvention:=Runtime.InteropServices.CallingConvention.StdCall)> _
         Private Shared Function DrawThemeBackground(ByVal hTheme As IntPtr, ByVal hdc As IntPtr, ByVal iPartId As Integer, ByVal iStateId As Integer, ByRef pRect As Rectangle, ByRef pClipRect As Rectangle) As Integer
         End Function
 
         <Runtime.InteropServices.DllImport("user32.dll", _
-            CallingConvention:=Runtime.InteropServices.CallingConvention.Cdecl)> _
+            CallingConvention:=Runtime.InteropServices.CallingConvention.StdCall)> _
         Private Shared Function SystemParametersInfo(ByVal uAction As Integer, ByVal uParam As Integer, ByRef lpvParam As Boolean, ByVal fuWinIni As Integer) As Integer
         End Function
 
@@ -281,7 +281,9 @@ Namespace Controls
                                     g.DrawImage(PictureBoxImage, CInt(tmpBmp.Width / 2 - PictureBoxImage.Width / 2), CInt(tmpBmp.Height / 2 - PictureBoxImage.Height / 2))
                                 ElseIf PictureBoxSize = 1 Then
                                     'stretch image
-                                    PictureBoxImage = New Bitmap(PictureBoxImage, Me.Parent.Size)
+                                    Dim kopie As Bitmap = PictureBoxImage
+                                    PictureBoxImage = New Bitmap(kopie, Me.Parent.Size)
+                                    kopie.Dispose()
 
                                 End If
 
@@ -296,6 +298,7 @@ Namespace Controls
                             g.DrawImage(PictureBoxImage, 0, 0)
 
                         End If
+                        If PictureBoxImage IsNot Nothing Then PictureBoxImage.Dispose()
 
                     End If
                     ' The source rectangle is Me.Bounds in parent pixels. A button at Left 40, Top
@@ -376,6 +379,8 @@ Namespace Controls
 
                             pevent.Graphics.DrawString(Me.Text, Me.Font, txtBrush, rect, sFormat)
                         End If
+                        txtBrush.Dispose()
+                        sFormat.Dispose()
 
                         ' Exit Sub also skips MyBase.OnPaint, so the base class does not paint
                         ' over the themed button.
@@ -524,7 +529,10 @@ Namespace Controls
 
             ' Pressed only while the left button is held over the control; any other move sets
             ' Hot.
-            If ControlRegion.IsVisible(mevent.X, mevent.Y) = True AndAlso mevent.Button = MouseButtons.Left Then
+            Dim gebied As Region = ControlRegion
+            Dim binnen As Boolean = gebied.IsVisible(mevent.X, mevent.Y)
+            gebied.Dispose()
+            If binnen = True AndAlso mevent.Button = MouseButtons.Left Then
                 ButtonDrawState = e_ButtonState.Pressed
             Else
                 If m_KeyDown = True Then

@@ -78,7 +78,7 @@ Public Class Combobox
         ' An exception anywhere in this block skips MyBase.OnTextChanged, so TextChanged is not
         ' raised for that change.
         Try
-            Dim frm As Form = Me.Parent
+            Dim frm As Form = Me.FindForm()
             If _AutoComplete Then
                 Dim i As Integer
                 Dim hp As String = Me.Text

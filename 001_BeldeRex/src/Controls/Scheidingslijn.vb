@@ -231,15 +231,18 @@ Namespace Controls
                     g.DrawLine(actiepen, beginPunt, eindDonker)
                 Case Else
                     Dim versie As String
-                    ' Compares "major.minor" as text against "5.0".
+                    ' Compares "major.minor" as a number against 5.0.
                     versie = System.Environment.OSVersion.Version.Major & "." & System.Environment.OSVersion.Version.Minor
-                    If versie > "5.0" Then
+                    If Val(versie) > 5.0 Then
                         g.DrawLine(actiepen, beginPunt, eindDonker)
                     Else
                         g.DrawLine(donkerpen, beginPunt, eindDonker)
                         g.DrawLine(lichtpen, startDonker, eindLicht)
                     End If
             End Select
+            donkerpen.Dispose()
+            lichtpen.Dispose()
+            actiepen.Dispose()
 
         End Sub
 
@@ -250,15 +253,17 @@ Namespace Controls
 
 
 
-            ' For example, height 100 with margin 5 draws from y = 5 to y = 90.
+            ' For example, height 100 with margin 5 draws from y = 5 to y = 95.
             beginPunt.Y += Me.Witruimte
-            eindPunt.Y -= (Me.Witruimte * 2)
+            eindPunt.Y -= Me.Witruimte
             ' The light line lies one pixel to the right of the dark one.
             startLicht = New System.Drawing.PointF(beginPunt.X + 1, beginPunt.Y)
             eindLicht = New System.Drawing.PointF(eindPunt.X + 1, eindPunt.Y)
 
             g.DrawLine(donkerpen, beginPunt, eindPunt)
             g.DrawLine(lichtpen, startLicht, eindLicht)
+            donkerpen.Dispose()
+            lichtpen.Dispose()
 
         End Sub
 

@@ -22,8 +22,8 @@ Public Class clsMappen
 
     Public ReadOnly Property Mappen() As String()
         Get
-            ' With no folders found this still returns a one-element array holding Nothing.
-            Dim retVal(0) As String
+            ' With no folders found this returns an empty array.
+            Dim retVal(-1) As String
             Dim teller As Integer
             For teller = 0 To _mappen.Count - 1
                 ReDim Preserve retVal(teller)
@@ -77,8 +77,9 @@ Public Class clsMappen
             'Inlezen
             _mappen = SubMappen(_pad)
         Catch ex As Exception
-            ' Klaar is still raised from Finally, so listeners get it even when the scan throws.
-            Throw ex
+            ' A folder that went away after Start leaves no folders; nothing is thrown on this
+            ' thread, and Klaar is still raised from Finally.
+            _mappen = New ArrayList
         Finally
             'Klaar
             RaiseEvent Klaar(Me, New StatusEventArgs(False))

@@ -29,8 +29,8 @@ Public Class klsRegister
     End Property
     Private Sub maaksleutel(ByVal naam As String)
         Try
-            ' Relative to rk; an existing key is opened rather than rejected.
-            rk.CreateSubKey(naam)
+            ' Relative to rk; an existing key is opened rather than rejected, and closed again.
+            rk.CreateSubKey(naam).Close()
         Catch ex As Exception
             Throw New Exception("De registersleutel kon niet gemaakt worden")
         End Try
@@ -64,6 +64,8 @@ Public Class klsRegister
     ''' </summary>
     Private Sub opensleutel(ByVal open As String)
         Try
+            ' The key opened before is closed first; rk only ever holds the last one.
+            If rk IsNot Nothing Then rk.Close()
             Select Case type
                 Case regtypes.ClassesRoot
                     rk = reg.ClassesRoot.OpenSubKey(open, True)

@@ -19,40 +19,39 @@ Public Class CLSTaal
     End Sub
 
     Public Sub New(ByVal bestand As String, ByVal AppPad As String)
-        ' With an empty bestand nothing is stored, not even AppPad, so Map and Huidig have no base
-        ' path.
+        ' With an empty bestand no file is read yet; AppPad is kept, so VanTaalNaam can load one.
+        Me.AppPad = AppPad
         If bestand <> "" Then
             _best = bestand
-            Me.AppPad = AppPad
             inlezen()
         End If
     End Sub
 
     Public Sub New(ByVal bestand As String, ByVal AppPad As String, ByVal map As String)
+        Me.AppPad = AppPad
+        _map = map
         If bestand <> "" Then
             _best = bestand
-            Me.AppPad = AppPad
             inlezen()
-            _map = map
         End If
     End Sub
 
     Public Sub New(ByVal bestand As String, ByVal AppPad As String, ByVal Venster As ITaal)
+        Me.AppPad = AppPad
+        ven = Venster
         If bestand <> "" Then
             _best = bestand
-            Me.AppPad = AppPad
             inlezen()
-            ven = Venster
         End If
     End Sub
 
     Public Sub New(ByVal bestand As String, ByVal AppPad As String, ByVal map As String, ByVal Venster As ITaal)
+        Me.AppPad = AppPad
+        _map = map
+        ven = Venster
         If bestand <> "" Then
             _best = bestand
-            Me.AppPad = AppPad
-            _map = map
             inlezen()
-            ven = Venster
         End If
     End Sub
 
@@ -95,10 +94,10 @@ Public Class CLSTaal
 
     Function Huidig() As String
         Dim t As String = _best
-        ' Assumes AppPad, a separator, six more characters and a four-character extension; the six
-        ' fit "Talen\" only.
+        ' Assumes AppPad, a separator, the folder with its separator and a four-character
+        ' extension.
         t = Right(t, t.Length - AppPad.Length - 1)
-        t = Right(t, t.Length - 6)
+        t = Right(t, t.Length - _map.Length - 1)
         t = Left(t, t.Length - 4)
         Return t
     End Function
@@ -118,18 +117,21 @@ Public Class CLSTaal
         ReDim teksten(0)
         Dim teller As Integer = -1
         FileOpen(1, Bestand, OpenMode.Input)
-        Do Until EOF(1)
-            teller = teller + 1
-            ReDim Preserve namen(teller)
-            ReDim Preserve teksten(teller)
-            Dim tyck(1) As String
-            ' Every line needs at least one ';', otherwise tyck(1) throws; text after a second ';'
-            ' is dropped: "Titel;Hallo;x" gives "titel" and "Hallo".
-            tyck = Split(LineInput(1), ";")
-            namen(teller) = LCase(tyck(0))
-            teksten(teller) = tyck(1)
-        Loop
-        FileClose(1)
+        Try
+            Do Until EOF(1)
+                teller = teller + 1
+                ReDim Preserve namen(teller)
+                ReDim Preserve teksten(teller)
+                Dim tyck(1) As String
+                ' Every line needs at least one ';', otherwise tyck(1) throws; text after a second
+                ' ';' is dropped: "Titel;Hallo;x" gives "titel" and "Hallo".
+                tyck = Split(LineInput(1), ";")
+                namen(teller) = LCase(tyck(0))
+                teksten(teller) = tyck(1)
+            Loop
+        Finally
+            FileClose(1)
+        End Try
     End Sub
 
     Function Waarde(ByVal variabel As String) As String
