@@ -325,13 +325,8 @@ Public Class BrowserTests
         Assert.Equal("<html>", Clipboard.GetText())
         bron.Close()
         ' The network fails during the download.
-        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
-        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
-        venster.mnBW.PerformClick()
-        Dim zonder As FrmSource = Application.OpenForms.OfType(Of FrmSource).Single()
-        Wacht(Function() zonder.lblURL.Text.StartsWith("Fout: "))
-        Net.WebRequest.DefaultWebProxy = proxy
-        zonder.Close()
+        ZonderNetwerk(Sub() venster.mnBW.PerformClick(), Function() Application.OpenForms.OfType(Of FrmSource).Single().lblURL.Text.StartsWith("Fout: "))
+        Application.OpenForms.OfType(Of FrmSource).Single().Close()
         venster.Dispose()
     End Sub
 End Class

@@ -62,6 +62,20 @@ Module Programma
         Assert.True(conditie(), "Timed out")
     End Sub
 
+    ''' <summary>
+    ''' Runs actie without a network (the proxy at a closed port) until klaar holds.
+    ''' </summary>
+    Sub ZonderNetwerk(ByVal actie As Action, ByVal klaar As Func(Of Boolean))
+        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
+        Try
+            actie()
+            Wacht(klaar)
+        Finally
+            Net.WebRequest.DefaultWebProxy = proxy
+        End Try
+    End Sub
+
     Function Browser(ByVal venster As FrmUnite, Optional ByVal index As Integer = -1) As UCWB
         Dim tab As TabPage = If(index < 0, venster.tcBrowser.SelectedTab, venster.tcBrowser.TabPages(index))
         Return CType(tab.Controls(0), UCWB)

@@ -207,12 +207,8 @@ Public Class ProgrammaTests
         Dim einde As Date = Date.Now.AddSeconds(2)
         Wacht(Function() Date.Now > einde)
         ' Without a network: the update server cannot be reached.
-        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
-        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
-        upd.ControleerNu(False)
         einde = Date.Now.AddSeconds(2)
-        Wacht(Function() Date.Now > einde)
-        Net.WebRequest.DefaultWebProxy = proxy
+        ZonderNetwerk(Sub() upd.ControleerNu(False), Function() Date.Now > einde)
         Assert.Equal({1, 0}, {geen, nieuw})
         venster.Dispose()
     End Sub
@@ -236,12 +232,9 @@ Public Class ProgrammaTests
         Geladen(venster)
         Assert.Equal("Gemeld", venster.tcBrowser.SelectedTab.Text)
         ' A start without a network: the list cannot be downloaded.
-        Dim proxy As Net.IWebProxy = Net.WebRequest.DefaultWebProxy
-        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:9")
-        Dim zonderLijst As New clsphi
+        Dim zonderLijst As clsphi = Nothing
         Dim einde As Date = Date.Now.AddSeconds(2)
-        Wacht(Function() Date.Now > einde)
-        Net.WebRequest.DefaultWebProxy = proxy
+        ZonderNetwerk(Sub() zonderLijst = New clsphi, Function() Date.Now > einde)
         Assert.True(zonderLijst.CheckURL("http://www.phishing.example/"))
         venster.Dispose()
     End Sub
