@@ -5,7 +5,6 @@ Namespace Controls
         Inherits Panel
         Private WithEvents lv As New ListView
         Private _pad As String
-        Private _station As String
         Private _filter() As String = {"*.*"}
         Private _icoontjes As New Windows.Forms.ImageList
         Private _mapicoonkl, _mapicoongr As Image
@@ -231,7 +230,7 @@ Namespace Controls
         ''' </summary>
         Function kanVolgende(ByVal SpeelIndex As Integer) As Boolean
             Try
-                Dim hond As String = _pad + "\" + lv.Items(SpeelIndex + 1).Text
+                Dim volgende As String = _pad + "\" + lv.Items(SpeelIndex + 1).Text
                 If lv.Items.Count = 0 Then
 
                     Throw New Exception()
@@ -240,7 +239,7 @@ Namespace Controls
 
                     Throw New Exception()
                 End If
-                If lv.Items.Count - 1 = SpeelIndex Or Not File.Exists(hond) Then
+                If lv.Items.Count - 1 = SpeelIndex Or Not File.Exists(volgende) Then
                     Return False
                 Else
                     Return True
@@ -268,8 +267,8 @@ Namespace Controls
 
                     Throw New Exception()
                 End If
-                Dim hond As String = _pad + "\" + lv.Items(SpeelIndex - 1).Text
-                If Not File.Exists(hond) Then
+                Dim vorige As String = _pad + "\" + lv.Items(SpeelIndex - 1).Text
+                If Not File.Exists(vorige) Then
                     Throw New Exception()
                 End If
                 Return True
@@ -326,34 +325,34 @@ Namespace Controls
             End Try
         End Sub
         Private Sub mapjes(ByVal pad As String)
-            Dim i As Integer, ik As String()
+            Dim i As Integer, mappen As String()
             Try
                 If Not Directory.Exists(pad) Then
                     Throw New Exception("De gekozen map bestaat niet")
                 End If
-                ik = Directory.GetDirectories(pad)
-                For i = 0 To UBound(ik)
+                mappen = Directory.GetDirectories(pad)
+                For i = 0 To UBound(mappen)
                     ' Keeps only the part after the last backslash or slash. For example
                     ' "C:\Data\Foto" becomes "Foto".
-                    lv.Items.Add(Microsoft.VisualBasic.Right(ik(i), ik(i).Length - Math.Max(InStrRev(ik(i), "\"), InStrRev(ik(i), "/"))), 0)
+                    lv.Items.Add(Microsoft.VisualBasic.Right(mappen(i), mappen(i).Length - Math.Max(InStrRev(mappen(i), "\"), InStrRev(mappen(i), "/"))), 0)
                 Next
             Catch ex As Exception
                 Throw ex
             End Try
         End Sub
         Private Sub bestandjes(ByVal pad As String, Optional ByVal findex As Integer = 0)
-            Dim i As Integer, ik As String()
+            Dim i As Integer, bestanden As String()
             Try
-                ik = Directory.GetFiles(pad, Filter(findex))
-                For i = 0 To UBound(ik)
+                bestanden = Directory.GetFiles(pad, Filter(findex))
+                For i = 0 To UBound(bestanden)
                     If _wt = WeergaveType.GroteIconen Then
-                        _icoontjes.Images.Add(Afbeelding.Icoon.KrijgStandaardIcoon(ik(i), Afbeelding.Icoon.IconSize.LargeIcon, ""))
+                        _icoontjes.Images.Add(Afbeelding.Icoon.KrijgStandaardIcoon(bestanden(i), Afbeelding.Icoon.IconSize.LargeIcon, ""))
                     Else
-                        _icoontjes.Images.Add(Afbeelding.Icoon.KrijgStandaardIcoon(ik(i), Afbeelding.Icoon.IconSize.SmallIcon, ""))
+                        _icoontjes.Images.Add(Afbeelding.Icoon.KrijgStandaardIcoon(bestanden(i), Afbeelding.Icoon.IconSize.SmallIcon, ""))
                     End If
                     ' Every file adds its own icon, so the index of the newest image belongs to
                     ' this item.
-                    lv.Items.Add(Microsoft.VisualBasic.Right(ik(i), ik(i).Length - Math.Max(InStrRev(ik(i), "\"), InStrRev(ik(i), "/"))), _icoontjes.Images.Count - 1)
+                    lv.Items.Add(Microsoft.VisualBasic.Right(bestanden(i), bestanden(i).Length - Math.Max(InStrRev(bestanden(i), "\"), InStrRev(bestanden(i), "/"))), _icoontjes.Images.Count - 1)
                 Next
             Catch ex As Exception
                 Throw ex

@@ -210,7 +210,7 @@ Namespace Controls
             Dim donkerpen As New System.Drawing.Pen(System.Drawing.SystemColors.ControlDark, 1)
             Dim lichtpen As New System.Drawing.Pen(System.Drawing.SystemColors.ControlLightLight, 1)
             Dim actiepen As New System.Drawing.Pen(System.Drawing.SystemColors.ActiveBorder, 1)
-            Dim startDonker, eindDonker, eindLicht As System.Drawing.PointF
+            Dim startLicht, eindDonker, eindLicht As System.Drawing.PointF
 
             ' The line starts after the margin and the title label. It ends at lengte minus the
             ' margin; for example, width 200, margin 5 and a 40-pixel label give a line from 45 to
@@ -218,7 +218,7 @@ Namespace Controls
             beginPunt.X += Me.Witruimte + Me.lbl.Width
             eindDonker = New System.Drawing.PointF(beginPunt.X + lengte - (Me.Witruimte * 2) - Me.lbl.Width, beginPunt.Y)
             ' The light line lies one pixel below the dark one, giving an etched look.
-            startDonker = New System.Drawing.PointF(beginPunt.X, beginPunt.Y + 1)
+            startLicht = New System.Drawing.PointF(beginPunt.X, beginPunt.Y + 1)
             eindLicht = New System.Drawing.PointF(eindDonker.X, eindDonker.Y + 1)
 
             ' Nooit draws the two-tone etched line and Altijd a single ActiveBorder line.
@@ -226,7 +226,7 @@ Namespace Controls
             Select Case Me._xp
                 Case XPStijl.Nooit
                     g.DrawLine(donkerpen, beginPunt, eindDonker)
-                    g.DrawLine(lichtpen, startDonker, eindLicht)
+                    g.DrawLine(lichtpen, startLicht, eindLicht)
                 Case XPStijl.Altijd
                     g.DrawLine(actiepen, beginPunt, eindDonker)
                 Case Else
@@ -237,7 +237,7 @@ Namespace Controls
                         g.DrawLine(actiepen, beginPunt, eindDonker)
                     Else
                         g.DrawLine(donkerpen, beginPunt, eindDonker)
-                        g.DrawLine(lichtpen, startDonker, eindLicht)
+                        g.DrawLine(lichtpen, startLicht, eindLicht)
                     End If
             End Select
             donkerpen.Dispose()

@@ -88,29 +88,28 @@ Public Class clsMappen
 
     Private Function SubMappen(ByVal Pad As String) As ArrayList
         Try
-            Dim malptr As New ArrayList
-            Dim zoekpad(0) As String
-            Dim temp As ArrayList
-            Dim telller, hhh As Integer
+            Dim gevonden As New ArrayList
+            Dim onderliggend As ArrayList
+            Dim teller, subteller As Integer
             '"Mapparry vullen."
-            malptr.AddRange(Directory.GetDirectories(Pad))
+            gevonden.AddRange(Directory.GetDirectories(Pad))
             '"Mapparry nalopen"
-            For telller = 0 To malptr.Count - 1
+            For teller = 0 To gevonden.Count - 1
                 ' An unreadable subfolder is skipped; its siblings are still scanned.
                 Try
                     'Onderliggende mappen inlezen
-                    temp = New ArrayList
-                    temp.AddRange(SubMappen(malptr(telller)))
+                    onderliggend = New ArrayList
+                    onderliggend.AddRange(SubMappen(gevonden(teller)))
                     'Onderliggende mappen toevoegen
-                    For hhh = 0 To temp.Count - 1
-                        malptr.Add(temp(hhh))
+                    For subteller = 0 To onderliggend.Count - 1
+                        gevonden.Add(onderliggend(subteller))
                     Next
                 Catch ex As Exception
                 End Try
             Next
             ' Each level sorts its own combined list before returning it.
-            malptr.Sort()
-            Return malptr
+            gevonden.Sort()
+            Return gevonden
         Catch ex As Exception
             Throw ex
         End Try

@@ -122,12 +122,12 @@ Public Class CLSTaal
                 teller = teller + 1
                 ReDim Preserve namen(teller)
                 ReDim Preserve teksten(teller)
-                Dim tyck(1) As String
-                ' Every line needs at least one ';', otherwise tyck(1) throws; text after a second
+                Dim delen(1) As String
+                ' Every line needs at least one ';', otherwise delen(1) throws; text after a second
                 ' ';' is dropped: "Titel;Hallo;x" gives "titel" and "Hallo".
-                tyck = Split(LineInput(1), ";")
-                namen(teller) = LCase(tyck(0))
-                teksten(teller) = tyck(1)
+                delen = Split(LineInput(1), ";")
+                namen(teller) = LCase(delen(0))
+                teksten(teller) = delen(1)
             Loop
         Finally
             FileClose(1)
