@@ -251,7 +251,7 @@ Namespace Controls
                     Dim sizemode As Boolean = False
                     Dim img As Boolean = False
                     Dim PictureBoxImage As Bitmap = Nothing
-                    Dim PictureBoxSize As PictureBoxSizeMode = 0
+                    Dim PictureBoxSize As PictureBoxSizeMode = PictureBoxSizeMode.Normal
 
                     For Each pInfo As System.Reflection.PropertyInfo In pInfoArray
                         If (pInfo.PropertyType Is GetType(PictureBoxSizeMode)) Then
@@ -267,19 +267,18 @@ Namespace Controls
                         Catch ex As Exception
                         End Try
                         ' SizeMode is read only when the parent has a property of that type.
-                        ' Otherwise PictureBoxSize stays 0 and the image is drawn at 0,0.
+                        ' Otherwise PictureBoxSize stays Normal and the image is drawn at 0,0.
                         If sizemode Then
                             Try
                                 'second: SizeMode
                                 PictureBoxSize = CType(Me.Parent.[GetType]().InvokeMember("SizeMode", System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.Public Or System.Reflection.BindingFlags.GetProperty, Nothing, Me.Parent, Nothing), PictureBoxSizeMode)
 
-                                ' 3 is PictureBoxSizeMode.CenterImage and 1 is StretchImage. For
-                                ' example, a 200-pixel-wide parent with a 50-pixel image puts the
-                                ' image at x = 75.
-                                If PictureBoxSize = 3 Then
+                                ' For example, a 200-pixel-wide parent with a 50-pixel image
+                                ' centred puts the image at x = 75.
+                                If PictureBoxSize = PictureBoxSizeMode.CenterImage Then
                                     'center image
                                     g.DrawImage(PictureBoxImage, CInt(tmpBmp.Width / 2 - PictureBoxImage.Width / 2), CInt(tmpBmp.Height / 2 - PictureBoxImage.Height / 2))
-                                ElseIf PictureBoxSize = 1 Then
+                                ElseIf PictureBoxSize = PictureBoxSizeMode.StretchImage Then
                                     'stretch image
                                     Dim kopie As Bitmap = PictureBoxImage
                                     PictureBoxImage = New Bitmap(kopie, Me.Parent.Size)
@@ -294,7 +293,7 @@ Namespace Controls
                         End If
                         ' CenterImage is already drawn. Normal, AutoSize and Zoom draw unscaled at
                         ' the origin, and StretchImage draws the parent-sized copy.
-                        If PictureBoxImage IsNot Nothing AndAlso PictureBoxSize <> 3 Then
+                        If PictureBoxImage IsNot Nothing AndAlso PictureBoxSize <> PictureBoxSizeMode.CenterImage Then
                             g.DrawImage(PictureBoxImage, 0, 0)
 
                         End If

@@ -7,10 +7,6 @@ Namespace Register
 ''' </summary>
 Public Class klsRegister
     Private rk As RegistryKey
-    ''' <summary>
-    ''' Only its shared hive fields are read, so it is never assigned.
-    ''' </summary>
-    Private reg As Registry
     Private p_type As regtypes
     Public Property type() As regtypes
         Get
@@ -68,19 +64,19 @@ Public Class klsRegister
             If rk IsNot Nothing Then rk.Close()
             Select Case type
                 Case regtypes.ClassesRoot
-                    rk = reg.ClassesRoot.OpenSubKey(open, True)
+                    rk = Registry.ClassesRoot.OpenSubKey(open, True)
                 Case regtypes.CurrentConfig
-                    rk = reg.CurrentConfig.OpenSubKey(open, True)
+                    rk = Registry.CurrentConfig.OpenSubKey(open, True)
                 Case regtypes.CurrentUser
-                    rk = reg.CurrentUser.OpenSubKey(open, True)
+                    rk = Registry.CurrentUser.OpenSubKey(open, True)
                 Case regtypes.DynData
-                    rk = reg.DynData.OpenSubKey(open, True)
+                    rk = Registry.DynData.OpenSubKey(open, True)
                 Case regtypes.LocalMachine
-                    rk = reg.LocalMachine.OpenSubKey(open, True)
+                    rk = Registry.LocalMachine.OpenSubKey(open, True)
                 Case regtypes.PreformanceData
-                    rk = reg.PerformanceData.OpenSubKey(open, True)
+                    rk = Registry.PerformanceData.OpenSubKey(open, True)
                 Case regtypes.Users
-                    rk = reg.Users.OpenSubKey(open, True)
+                    rk = Registry.Users.OpenSubKey(open, True)
             End Select
             p_laatste = open
         Catch ex As Exception
