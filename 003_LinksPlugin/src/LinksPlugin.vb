@@ -34,11 +34,10 @@ Public Class LinksPlugin
         namen.Clear()
         FileOpen(i, p, OpenMode.Input)
         While Not EOF(i)
-            Dim l() As String = New String(1) {}
-            l = Split(LineInput(i), ";")
-            If l.Length >= 2 Then
-                namen.Add(l(0))
-                urls.Add(l(1))
+            Dim delen() As String = Split(LineInput(i), ";")
+            If delen.Length >= 2 Then
+                namen.Add(delen(0))
+                urls.Add(delen(1))
             End If
         End While
         FileClose(i)
@@ -126,15 +125,15 @@ Public Class LinksPlugin
 
     Private Sub LaadInstellingen()
 
-        Dim mision As New klsSReg
-        sort = CBool(mision.InstellingOpenen(regtypes.LocalMachine, regr, "sort", "True"))
+        Dim reg As New klsSReg
+        sort = CBool(reg.InstellingOpenen(regtypes.LocalMachine, regr, "sort", "True"))
 
     End Sub
 
     Private Sub InstellingenOpslaan()
 
-        Dim mision As New klsSReg
-        mision.InstellingOpslaan(regtypes.LocalMachine, regr, "sort", CStr(sort))
+        Dim reg As New klsSReg
+        reg.InstellingOpslaan(regtypes.LocalMachine, regr, "sort", CStr(sort))
 
     End Sub
 
