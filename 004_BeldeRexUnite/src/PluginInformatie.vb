@@ -28,7 +28,7 @@ Public Class clPluginLader
             Dim plpad As String = AppPad()
             If IO.Directory.Exists(plpad & "\plugins") Then
                 Dim Bestanden() As String = IO.Directory.GetFiles(plpad & "\plugins", "*.dll")
-                Dim a As Integer, t As Type, ass As Assembly, I As IPlugin
+                Dim a As Integer, t As Type, ass As Assembly
                 For a = 0 To Bestanden.Length - 1
                     ' Every type in every DLL is created once just to test for IPlugin. Types
                     ' without a usable parameterless constructor throw and are skipped, and so is a
@@ -39,10 +39,9 @@ Public Class clPluginLader
                             Try
                                 Dim cplugin As Object = Activator.CreateInstance(t)
                                 If TypeOf cplugin Is IPlugin Then
-                                    I = cplugin
                                     Dim P As New PluginInformatie
                                     AddHandler P.handleEvent, AddressOf URLEvent
-                                    P.Object = I
+                                    P.Object = cplugin
                                     P.Bestand = Bestanden(a)
                                     ' The assembly full name and the class name together are the key
                                     ' matched against lines in plugins.renvobex.
@@ -67,16 +66,15 @@ Public Class clPluginLader
     ''' </summary>
     Public Sub ActiveerPlugins()
         If IO.File.Exists("plugins.renvobex") Then
-            Dim i2 As Integer = FreeFile()
+            Dim nr As Integer = FreeFile()
             Try
-                FileOpen(i2, "plugins.renvobex", OpenMode.Input, OpenAccess.Default, OpenShare.Default)
-                While Not EOF(i2)
-                    Dim l As String = LineInput(i2)
-                    For i3 As Integer = 0 To Plugins.Count - 1
-                        If TypeOf Plugins.Item(i3) Is PluginInformatie Then
-                            Dim p As PluginInformatie = Plugins.Item(i3)
-                            Dim it(2) As String
-                            it = Split(l, ";")
+                FileOpen(nr, "plugins.renvobex", OpenMode.Input, OpenAccess.Default, OpenShare.Default)
+                While Not EOF(nr)
+                    Dim l As String = LineInput(nr)
+                    For i As Integer = 0 To Plugins.Count - 1
+                        If TypeOf Plugins.Item(i) Is PluginInformatie Then
+                            Dim p As PluginInformatie = Plugins.Item(i)
+                            Dim it() As String = Split(l, ";")
                             Dim t As Integer
                             Try
                                 t = it(2)
@@ -91,9 +89,7 @@ Public Class clPluginLader
             Finally
                 ' Runs even when reading throws. The exception still leaves this method
                 ' afterwards.
-                Dim fn(0) As Integer
-                fn(0) = i2
-                FileClose(fn)
+                FileClose(nr)
             End Try
         End If
     End Sub
@@ -102,17 +98,15 @@ Public Class clPluginLader
     ''' the format ActiveerPlugins reads.
     ''' </summary>
     Public Sub AssembliesOpslaan()
-        Dim i2 As Integer = FreeFile()
-        FileOpen(i2, "plugins.renvobex", OpenMode.Output, OpenAccess.Default, OpenShare.Default)
-        For i3 As Integer = 0 To Plugins.Count - 1
-            If TypeOf Plugins.Item(i3) Is PluginInformatie Then
-                Dim p As PluginInformatie = Plugins.Item(i3)
-                PrintLine(i2, p.Assembly & ";" & p.ClassName & ";" & CStr(p.StartType))
+        Dim nr As Integer = FreeFile()
+        FileOpen(nr, "plugins.renvobex", OpenMode.Output, OpenAccess.Default, OpenShare.Default)
+        For i As Integer = 0 To Plugins.Count - 1
+            If TypeOf Plugins.Item(i) Is PluginInformatie Then
+                Dim p As PluginInformatie = Plugins.Item(i)
+                PrintLine(nr, p.Assembly & ";" & p.ClassName & ";" & CStr(p.StartType))
             End If
         Next
-        Dim fn(0) As Integer
-        fn(0) = i2
-        FileClose(fn)
+        FileClose(nr)
     End Sub
     Private Sub URLEvent(ByVal sender As Object, ByVal e As OpenURLEventArgs)
         RaiseEvent NieuweUrl(sender, e)
@@ -124,8 +118,8 @@ Public Class clPluginLader
         End Try
     End Function
     ''' <summary>
-    ''' Image 1 marks a started plugin and 0 a stopped one. Start type 2 overrides both with image
-    ''' 2. After an error a message is shown and Nothing is returned.
+    ''' Image 1 marks a started plugin and 0 a stopped one. Start type uitgesloten overrides both
+    ''' with image 2. After an error a message is shown and Nothing is returned.
     ''' </summary>
     Public Function GeefPluginsListViewItems(Optional ByVal selind As Integer = -1) As System.Collections.ArrayList
         Dim lvilst As New System.Collections.ArrayList
@@ -141,11 +135,11 @@ Public Class clPluginLader
                         lvi.ImageIndex = 0
                     End If
                     Select Case p.StartType
-                        Case 0
+                        Case startMode.handmatig
                             lvi.SubItems.Add(tl.Waarde("ha"))
-                        Case 1
+                        Case startMode.automatisch
                             lvi.SubItems.Add(tl.Waarde("aut"))
-                        Case 2
+                        Case startMode.uitgesloten
                             lvi.SubItems.Add(tl.Waarde("uit"))
                             lvi.ImageIndex = 2
                     End Select
@@ -234,8 +228,8 @@ Public Class PluginInformatie
     Dim _best, _assembly, _cn As String
     Dim _st As Integer
     ''' <summary>
-    ''' Start type 1 starts the plugin on activation. Type 2 stops a started plugin as soon as it is
-    ''' set and keeps Start from starting it.
+    ''' Start type automatisch starts the plugin on activation. Uitgesloten stops a started plugin
+    ''' as soon as it is set and keeps Start from starting it.
     ''' </summary>
     Public Property StartType() As Integer
         Get
@@ -243,7 +237,7 @@ Public Class PluginInformatie
         End Get
         Set(ByVal Value As Integer)
             _st = Value
-            If Value = 2 AndAlso Gestart Then
+            If Value = clPluginLader.startMode.uitgesloten AndAlso Gestart Then
                 [Stop](False)
             End If
         End Set
@@ -301,17 +295,17 @@ Public Class PluginInformatie
         End Get
     End Property
     ''' <summary>
-    ''' When ST is given it is stored first, which stops the plugin for 2, and the plugin is started
-    ''' only for 1. Without ST, the plugin starts unless its type is 2. The language is applied in
-    ''' every case.
+    ''' When ST is given it is stored first, which stops the plugin for uitgesloten, and the plugin
+    ''' is started only for automatisch. Without ST, the plugin starts unless it is uitgesloten.
+    ''' The language is applied in every case.
     ''' </summary>
     Public Sub Start(Optional ByVal ST As Integer = -1)
         If ST <> -1 Then
             StartType = ST
-            If ST = 1 Then
+            If ST = clPluginLader.startMode.automatisch Then
                 [Object].Start()
             End If
-        ElseIf StartType <> 2 Then
+        ElseIf StartType <> clPluginLader.startMode.uitgesloten Then
             [Object].Start()
         End If
         ZetTaal(Systeem.taal)
