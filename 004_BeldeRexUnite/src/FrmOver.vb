@@ -1,5 +1,4 @@
 Imports BeldeRex
-Imports BeldeRex.Systeem
 Public Class FrmOver
     Dim tl As Taal.CLSTaal = Systeem.tl
 

@@ -1,4 +1,4 @@
-Imports BeldeRex.Taal, BeldeRex.Systeem
+Imports BeldeRex.Taal
 Public Class FrmURL
 
     Private tl As CLSTaal = Systeem.tl

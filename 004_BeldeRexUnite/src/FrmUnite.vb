@@ -1,7 +1,7 @@
 Imports System.IO, System.Xml
 Imports System.Runtime.InteropServices
 Imports System.ComponentModel
-Imports BeldeRex.Web, BeldeRex.Unite
+Imports BeldeRex.Unite
 Imports BeldeRex.Unite.Plugin
 Imports BeldeRex.Controls
 
