@@ -117,11 +117,10 @@ Public Class FrmInstel
 
     Private Sub FrmInstel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         With e.Graphics
-            Dim Sleep As New LinearGradientBrush(ClientRectangle, System.Drawing.Color.Gold, Color.Black, LinearGradientMode.Vertical)
-            Dim r As New Rectangle
+            Dim verloop As New LinearGradientBrush(ClientRectangle, System.Drawing.Color.Gold, Color.Black, LinearGradientMode.Vertical)
+            Dim r As New Rectangle(0, 0, 25, ClientSize.Height)
 
-            r = New Rectangle(0, 0, 25, ClientSize.Height)
-            .FillRectangle(Sleep, r)
+            .FillRectangle(verloop, r)
 
             ' This moves the origin 10 pixels above the bottom of the strip, for example to (2,
             ' 237) for a height of 247. Rotating by 270 degrees then makes the title run upward.
@@ -130,7 +129,7 @@ Public Class FrmInstel
             Dim letter As New Font("Verdana", 10, FontStyle.Bold)
             .DrawString(Text, letter, Brushes.White, 0, 0)
             letter.Dispose()
-            Sleep.Dispose()
+            verloop.Dispose()
         End With
     End Sub
 

@@ -23,11 +23,9 @@ Public Class FrmPB
         ' not written.
         FileOpen(1, Systeem.bestand(Systeem.onderdeel.popups), OpenMode.Output)
         For i As Integer = 0 To popup.Length - 1
-            With popup(i)
-                If popup(i) <> "" Then
-                    PrintLine(1, popup(i))
-                End If
-            End With
+            If popup(i) <> "" Then
+                PrintLine(1, popup(i))
+            End If
         Next
         ' FileClose with no arguments closes every file opened with FileOpen.
         FileClose()
@@ -45,10 +43,10 @@ Public Class FrmPB
             If .Items.IndexOf(_url) <> -1 Then
                 Exit Sub
             Else
-                Dim het As Integer = popup.Length
-                ' popup(het) gives het + 1 slots, so the new address goes in the last one.
-                ReDim Preserve popup(het)
-                popup(het) = _url
+                Dim nieuw As Integer = popup.Length
+                ' popup(nieuw) gives nieuw + 1 slots, so the new address goes in the last one.
+                ReDim Preserve popup(nieuw)
+                popup(nieuw) = _url
                 opslaan()
                 ' Inlezen only appends, so the list must be cleared first or every entry would
                 ' appear twice.
@@ -85,10 +83,9 @@ Public Class FrmPB
 
     Private Sub FrmPB_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         With e.Graphics
-            Dim p_rgb As New Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color.Gold, Color.Black, Drawing2D.LinearGradientMode.Vertical)
-            Dim rct As New Rectangle
-            rct = New Rectangle(0, 0, 25, ClientSize.Height)
-            .FillRectangle(p_rgb, rct)
+            Dim verloop As New Drawing2D.LinearGradientBrush(Me.ClientRectangle, Color.Gold, Color.Black, Drawing2D.LinearGradientMode.Vertical)
+            Dim rct As New Rectangle(0, 0, 25, ClientSize.Height)
+            .FillRectangle(verloop, rct)
             ' Rotation turns around the origin, so it is first moved near the bottom of the
             ' 25-pixel strip to draw the title upward.
             .TranslateTransform(2, ClientSize.Height - 10)
@@ -96,7 +93,7 @@ Public Class FrmPB
             Dim letter As New Font("Verdana", 10, FontStyle.Bold)
             .DrawString(Text, letter, Brushes.White, 0, 0)
             letter.Dispose()
-            p_rgb.Dispose()
+            verloop.Dispose()
         End With
     End Sub
 

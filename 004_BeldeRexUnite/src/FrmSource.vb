@@ -22,39 +22,39 @@ Public Class FrmSource
 	''' shows to the form's thread.
 	''' </summary>
 	Private Sub Download()
-		Dim sl As System.Net.WebClient
-		Dim wg As String
+		Dim wc As System.Net.WebClient
+		Dim tijdelijk As String
 		Dim tw As Integer
 
 		venster.Post(Sub(s) lblURL.Text = tl.Waarde("bdld"), Nothing)
 
-		sl = New System.Net.WebClient
-		wg = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache)
-		wg = System.IO.Path.Combine(wg, Environment.TickCount & ".html")
+		wc = New System.Net.WebClient
+		tijdelijk = Environment.GetFolderPath(Environment.SpecialFolder.InternetCache)
+		tijdelijk = System.IO.Path.Combine(tijdelijk, Environment.TickCount & ".html")
 
 		tw = FreeFile()
 
 		Try
-			sl.DownloadFile(url, wg)
+			wc.DownloadFile(url, tijdelijk)
 		Catch ex As Exception
 			' An address that cannot be fetched is reported in the label, not on this thread.
 			venster.Post(Sub(s) lblURL.Text = tl.Waarde("fout") & ": " & ex.Message, Nothing)
 			Exit Sub
 		End Try
 
-		FileOpen(tw, wg, OpenMode.Input)
+		FileOpen(tw, tijdelijk, OpenMode.Input)
 
-		Dim be As String
+		Dim bron As String
 		While Not EOF(tw)
 			' LineInput drops each line end, so CR LF is added back; the multiline text box
 			' only breaks lines on CR LF.
-			be &= LineInput(tw) & Chr(13) & Chr(10)
+			bron &= LineInput(tw) & Chr(13) & Chr(10)
 		End While
 
 		FileClose(tw)
 
-		System.IO.File.Delete(wg)
-		venster.Post(Sub(s) txtSource.Text = be, Nothing)
+		System.IO.File.Delete(tijdelijk)
+		venster.Post(Sub(s) txtSource.Text = bron, Nothing)
 
 		venster.Post(Sub(s) lblURL.Text = tl.Waarde("url") & ": " & url, Nothing)
 	End Sub

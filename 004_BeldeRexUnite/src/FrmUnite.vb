@@ -452,15 +452,15 @@ Public Class FrmUnite
     ''' </summary>
     Private Function mnPB() As ContextMenu
         Dim c As New ContextMenu
-        Dim i As New MenuItem(tl.Waarde("popbl"), AddressOf mnPopupB_Click)
-        Dim ii As New MenuItem(tl.Waarde("mnTU"), AddressOf mnTU_Click)
-        Dim ins As New MenuItem("&" & tl.Waarde("instel") & "...", AddressOf mnPBInst_Click)
-        ii.Enabled = pb
-        i.Checked = pb
-        c.MenuItems.Add(i)
-        c.MenuItems.Add(ii)
+        Dim blokkeren As New MenuItem(tl.Waarde("popbl"), AddressOf mnPopupB_Click)
+        Dim tijdelijk As New MenuItem(tl.Waarde("mnTU"), AddressOf mnTU_Click)
+        Dim instellingen As New MenuItem("&" & tl.Waarde("instel") & "...", AddressOf mnPBInst_Click)
+        tijdelijk.Enabled = pb
+        blokkeren.Checked = pb
+        c.MenuItems.Add(blokkeren)
+        c.MenuItems.Add(tijdelijk)
         c.MenuItems.Add("-")
-        c.MenuItems.Add(ins)
+        c.MenuItems.Add(instellingen)
         Return c
     End Function
 
@@ -614,14 +614,14 @@ Public Class FrmUnite
 
     Private Sub mnFav_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnFav.Popup
         If IO.File.Exists(ucF.bestand) Then ucF.inlezen()
-        Dim ii As MenuItem
+        Dim huidige As MenuItem
         Dim i As Integer
         mnFav.MenuItems.Clear()
-        Dim tev As New MenuItem("", New EventHandler(AddressOf mnF_Click))
-        ii = New MenuItem(tl.Waarde("hpt"), New EventHandler(AddressOf mnFav_si_click))
-        If ucF.Visible = False Then tev.Text = tl.Waarde("wgv") Else tev.Text = tl.Waarde("vbg")
-        mnFav.MenuItems.Add(tev)
-        mnFav.MenuItems.Add(ii)
+        Dim toonVerberg As New MenuItem("", New EventHandler(AddressOf mnF_Click))
+        huidige = New MenuItem(tl.Waarde("hpt"), New EventHandler(AddressOf mnFav_si_click))
+        If ucF.Visible = False Then toonVerberg.Text = tl.Waarde("wgv") Else toonVerberg.Text = tl.Waarde("vbg")
+        mnFav.MenuItems.Add(toonVerberg)
+        mnFav.MenuItems.Add(huidige)
         Dim _nml As String() = ucF.KrijgNamen
         If _nml.Length > 0 Then
             mnFav.MenuItems.Add("-")

@@ -26,8 +26,8 @@ Public Class clsZoekEngine
         tweakers = "http://www.tweakers.net/meuktracker?Query="
         zs = Site
     End Sub
-    Private Sub Vervang(ByRef Hudig As String, ByVal Vervang As String, ByVal Door As String)
-        Hudig = Replace(Hudig, Vervang, Door)
+    Private Sub Vervang(ByRef Huidig As String, ByVal Vervang As String, ByVal Door As String)
+        Huidig = Replace(Huidig, Vervang, Door)
     End Sub
     Private Function SpecialChar(ByVal URLW As String) As String
         Dim nw As String
@@ -60,12 +60,12 @@ Public Class clsZoekEngine
         Return nw
     End Function
     Private Function ZoekInString(ByVal url As String, ByVal zoek As String) As String
-        Dim tmp As Integer
+        Dim positie As Integer
         Dim tekst As String
-        tmp = InStr(url, zoek)
+        positie = InStr(url, zoek)
         ' InStr is 1-based, so this keeps everything after the key: for "x?q=ab&c" with "q=" at 3,
         ' Right takes 8-3-2+1 = 4 characters, "ab&c", and the "&" cut leaves "ab".
-        tekst = SpecialChar(Microsoft.VisualBasic.Right(url, url.Length - tmp - zoek.Length + 1))
+        tekst = SpecialChar(Microsoft.VisualBasic.Right(url, url.Length - positie - zoek.Length + 1))
         If InStr(tekst, "&") - 1 > 0 Then
             tekst = Microsoft.VisualBasic.Left(tekst, InStr(tekst, "&") - 1)
         End If
@@ -201,25 +201,25 @@ Public Class clsZoekEngine
 End Class
 Public Class FavIcon
     Public Function zoekFAVIcon(ByVal tekst As String) As String
-        Dim tmp, tmp2 As Integer
-        Dim link, nw2, orgi As String
+        Dim linkBegin, linkEind As Integer
+        Dim link, nw2 As String
         nw2 = LCase(tekst)
-        tmp = InStr(nw2, "<link")
-        If tmp > 1 Then
-            tmp2 = InStr(tmp, nw2, ">")
+        linkBegin = InStr(nw2, "<link")
+        If linkBegin > 1 Then
+            linkEind = InStr(linkBegin, nw2, ">")
             ' Only the first "<link" tag is examined, taken up to its ">". The text is lowercased
             ' first, so the returned address is lowercase too.
-            link = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Right(nw2, nw2.Length - tmp + 1), tmp2 - tmp + 1)
+            link = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Right(nw2, nw2.Length - linkBegin + 1), linkEind - linkBegin + 1)
             If InStr(link, "icon") > 0 Then
-                Dim tmp3, tmp4 As Integer
-                tmp3 = InStr(link, "href=") + 5
+                Dim hrefBegin, icoEind As Integer
+                hrefBegin = InStr(link, "href=") + 5
                 ' Only an .ico address is used; any other icon counts as none.
-                If InStr(tmp3, link, ".ico") = 0 Then Return ""
-                tmp4 = InStr(tmp3, link, ".ico") + 3
-                ' tmp3 points at the quote after "href=", which Right drops. For <link rel="icon"
-                ' href="/a.ico">, tmp3 is 23 and tmp4 is 29, giving the six characters "/a.ico".
-                orgi = Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Right(link, link.Length - tmp3), tmp4 - tmp3)
-                Return orgi
+                If InStr(hrefBegin, link, ".ico") = 0 Then Return ""
+                icoEind = InStr(hrefBegin, link, ".ico") + 3
+                ' hrefBegin points at the quote after "href=", which Right drops. For <link
+                ' rel="icon" href="/a.ico">, hrefBegin is 23 and icoEind is 29, giving the six
+                ' characters "/a.ico".
+                Return Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Right(link, link.Length - hrefBegin), icoEind - hrefBegin)
             Else
                 Return ""
             End If
@@ -240,16 +240,13 @@ Public Class FavIcon
             nw = locatie & nw
         End If
 
-        Dim foto As Image
-        foto = download(nw)
-        Return foto
+        Return download(nw)
     End Function
 
     Private Function download(ByVal url As String) As Image
         Dim reader As System.IO.Stream
         Dim objRequest As System.Net.WebRequest
         Dim objResponse As System.Net.WebResponse
-        Dim oneImage As Image
 
         objRequest = System.Net.WebRequest.Create(url)
         ' The timeout is in milliseconds, so 15 seconds.
@@ -263,8 +260,7 @@ Public Class FavIcon
         ' open for as long as the image is used, so it reads from the copy in memory. Failed
         ' requests and non-image data throw here or in GetResponse.
         objResponse.Close()
-        oneImage = Image.FromStream(reader)
-        Return oneImage
+        Return Image.FromStream(reader)
     End Function
 
 End Class

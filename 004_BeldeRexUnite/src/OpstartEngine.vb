@@ -18,10 +18,10 @@ Public Class OpstartEngine
             Systeem.tbest = "talen\Nederlands.csv"
             Systeem.tl = New BeldeRex.Taal.CLSTaal(Systeem.tbest, AppPad)
         End If
-        Dim urloeff As String
+        Dim urlopen As String
         ' A switch that did its work ends startup here, without a window and without taking the
         ' mutex.
-        If commandos(urloeff) Then
+        If commandos(urlopen) Then
 
         ElseIf Not mtx.WaitOne(0, False) Then
             MessageBox.Show(Systeem.tl.Waarde("pig"), Systeem.prog, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -36,10 +36,10 @@ Public Class OpstartEngine
             UniteRif.ZetTaal()
             UniteRif.zoekbalk()
             'Creeër een nieuwe browser
-            If urloeff = "" Then
+            If urlopen = "" Then
                 UniteRif.nieuweBrowser()
             Else
-                UniteRif.nieuweBrowser(urloeff)
+                UniteRif.nieuweBrowser(urlopen)
             End If
             If Not Systeem.gpl Then
                 UniteRif.mnPlins.Visible = False

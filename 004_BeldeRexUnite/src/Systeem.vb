@@ -79,9 +79,7 @@ Module Systeem
             popup(i) = LineInput(1)
             i += 1
         Loop
-        Dim fn(0) As Integer
-        fn(0) = 1
-        FileClose(fn)
+        FileClose(1)
     End Sub
     'Sub om de instelingen op te slaan in het register
     Public Sub RegisterOpslaan()
@@ -146,7 +144,7 @@ Module Systeem
             Return rr
         End If
         rr = Right(url, url.Length - start.Length)
-        Dim ind As String = rr.IndexOf("/")
+        Dim ind As Integer = rr.IndexOf("/")
         If ind > -1 Then
             rr = Left(rr, ind)
         End If

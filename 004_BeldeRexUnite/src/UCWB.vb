@@ -148,38 +148,38 @@ Public Class UCWB
                 host.cmbURL.Text = "unite:" & LCase(tl.Waarde("fout"))
             End If
         Else
-            Dim __titel As String
+            Dim titel As String
             Try
-                __titel = axw.Document.title
+                titel = axw.Document.title
             Catch
-                __titel = axw.LocationName
+                titel = axw.LocationName
             End Try
             ' Cut to 30 characters plus "...". For example, a 45-character title shows its first
             ' 30 characters and "...". The text is compared first so the tab is not reassigned on
             ' every event.
-            If __titel.Length > 30 Then
-                If Me.Tab.Text <> Strings.Left(__titel, 30) + "..." Then Me.Tab.Text = Strings.Left(__titel, 30) + "..."
-            ElseIf __titel.Length = 0 Then
+            If titel.Length > 30 Then
+                If Me.Tab.Text <> Strings.Left(titel, 30) + "..." Then Me.Tab.Text = Strings.Left(titel, 30) + "..."
+            ElseIf titel.Length = 0 Then
                 Me.Tab.Text = tl.Waarde("nml")
-                __titel = tl.Waarde("nml")
+                titel = tl.Waarde("nml")
             Else
-                If Me.Tab.Text <> __titel Then
-                    Me.Tab.Text = __titel
+                If Me.Tab.Text <> titel Then
+                    Me.Tab.Text = titel
                 End If
             End If
 
             If tc.ShowToolTips AndAlso axw.Document IsNot Nothing Then
-                Me.Tab.ToolTipText = __titel & " (" & Me.axw.Document.location.href & ")"
+                Me.Tab.ToolTipText = titel & " (" & Me.axw.Document.location.href & ")"
             End If
             If tc.SelectedTab Is Me.Tab Then
                 ' Systeem._nwb chooses the window title order: "title - program" or "program -
                 ' title".
                 If Systeem._nwb Then
-                    host.Text = __titel + " - " + Systeem.prog
+                    host.Text = titel + " - " + Systeem.prog
                 Else
-                    host.Text = Systeem.prog + " - " + __titel
+                    host.Text = Systeem.prog + " - " + titel
                 End If
-                host.titel = __titel
+                host.titel = titel
                 host.url = axw.Document.location.href
             End If
         End If
@@ -216,7 +216,7 @@ Public Class UCWB
             _cmd = axw.QueryStatusWB(_OLECMDID)
             ' Only the ENABLED bit of the returned OLECMDF flags counts. ExecWB runs only when the
             ' browser reports the command as enabled.
-            HandelingControleren = IIf((_cmd And SHDocVw.OLECMDF.OLECMDF_ENABLED) <> 0, True, False)
+            HandelingControleren = (_cmd And SHDocVw.OLECMDF.OLECMDF_ENABLED) <> 0
             If HandelingControleren Then
                 Dim param As Object = Nothing
                 axw.ExecWB(_OLECMDID, SHDocVw.OLECMDEXECOPT.OLECMDEXECOPT_DODEFAULT, param, param)
@@ -285,10 +285,8 @@ Public Class UCWB
                     host.imlTabs.Images.RemoveAt(Tab.ImageIndex)
                 End If
             End If
-            Dim fiImage As Image
-            fiImage = fi.dldImage(fic, axw.Document.domain, axw.LocationURL)
             ' AddStrip returns the index of the first image it adds.
-            Tab.ImageIndex = host.imlTabs.Images.AddStrip(fiImage)
+            Tab.ImageIndex = host.imlTabs.Images.AddStrip(fi.dldImage(fic, axw.Document.domain, axw.LocationURL))
         End If
     End Sub
 
@@ -404,8 +402,8 @@ Public Class UCWB
         fout = True
         ' The host's value for the language code, followed by the status code, gives the error
         ' page address.
-        Dim i As String = host(tl.Waarde("lanc")) + foutcode
-        axw.Navigate2(i)
+        Dim adres As String = host(tl.Waarde("lanc")) + foutcode
+        axw.Navigate2(adres)
         host.ppb = False
     End Sub
     Private Sub BrowserFout(ByVal foutcode As String, ByVal pagina As TabPage) Handles host.BrowserFout
@@ -472,7 +470,7 @@ Public Class UCWB
         Dim _cmd As Integer
         Dim HandelingControleren As Boolean
         _cmd = axw.QueryStatusWB(_OLECMDID)
-        HandelingControleren = IIf((_cmd And SHDocVw.OLECMDF.OLECMDF_ENABLED) <> 0, True, False)
+        HandelingControleren = (_cmd And SHDocVw.OLECMDF.OLECMDF_ENABLED) <> 0
         Return HandelingControleren
     End Function
 

@@ -40,7 +40,7 @@ Public Class clsLite
         Dim trg As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\IxriTra"
         Dim bron As String = Application.StartupPath
         Dim hist As String = trg & "\URLges.renvobex"
-        Dim heis As String = bron & "\URLges.renvobex"
+        Dim hish As String = bron & "\URLges.renvobex"
         Dim popup As String = trg & "\popup.renvobex"
         Dim poph As String = bron & "\popup.renvobex"
         Dim fav As String = trg & "\Fav.renvobex"
@@ -49,9 +49,9 @@ Public Class clsLite
         If l Then
             If IO.Directory.Exists(trg) Then
                 If IO.File.Exists(fah) Then IO.File.Delete(fah)
-                If IO.File.Exists(heis) Then IO.File.Delete(heis)
+                If IO.File.Exists(hish) Then IO.File.Delete(hish)
                 If IO.File.Exists(poph) Then IO.File.Delete(poph)
-                If IO.File.Exists(hist) Then IO.File.Move(hist, heis)
+                If IO.File.Exists(hist) Then IO.File.Move(hist, hish)
                 If IO.File.Exists(popup) Then IO.File.Move(popup, poph)
                 If IO.File.Exists(fav) Then IO.File.Move(fav, fah)
                 IO.Directory.Delete(trg, True)
@@ -71,7 +71,7 @@ Public Class clsLite
             If IO.File.Exists(hist) Then IO.File.Delete(hist)
             If IO.File.Exists(popup) Then IO.File.Delete(popup)
 
-            If IO.File.Exists(heis) Then IO.File.Move(heis, hist)
+            If IO.File.Exists(hish) Then IO.File.Move(hish, hist)
             If IO.File.Exists(poph) Then IO.File.Move(poph, popup)
             If IO.File.Exists(fah) Then IO.File.Move(fah, fav)
             reg.InstalleerNF("BeldeRex", "Unite.RENVOBEX", Application.ExecutablePath)

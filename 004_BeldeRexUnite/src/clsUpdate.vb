@@ -4,16 +4,16 @@ Public Class clsUpdate
 
 
 #Region "Constanten"
-    Private Const _mM As String = "http://updates.example/"
-    Private Const _c As String = _mM & "downloads/controle.php?app=unite"
-    Private Const _d As String = _mM & "unite"
+    Private Const _server As String = "http://updates.example/"
+    Private Const _controleUrl As String = _server & "downloads/controle.php?app=unite"
+    Private Const _downloadUrl As String = _server & "unite"
 #End Region
 
 #Region "Member variabelen"
     Private _pad As String
     Private trd As Threading.Thread
-    Private _hv As String
-    Private _ops As Boolean  'wanneer ControleerNu voor de eerste keer wordt uitgevoerd
+    Private _huidigeVersie As String
+    Private _opstart As Boolean  'wanneer ControleerNu voor de eerste keer wordt uitgevoerd
 #End Region
 
 #Region "Eventhandlers"
@@ -46,13 +46,13 @@ Public Class clsUpdate
     'Constructor
     Public Sub New(ByVal AppPad As String, ByVal Huidig As String)
         _pad = AppPad
-        _hv = Huidig
+        _huidigeVersie = Huidig
     End Sub
 #End Region
 
 
     Public Sub ControleerNu(Optional ByVal opstart As Boolean = False)
-        _ops = opstart
+        _opstart = opstart
         trd = New Threading.Thread(AddressOf Controleer)
         trd.Start()
     End Sub
@@ -60,7 +60,7 @@ Public Class clsUpdate
 #Region "Member functies en Subs"
     Public ReadOnly Property DownloadURL() As String
         Get
-            Return _d
+            Return _downloadUrl
         End Get
     End Property
 #End Region
@@ -74,12 +74,12 @@ Public Class clsUpdate
         Dim v As String
         Dim nieuwer As Boolean
         Try
-            wc.DownloadFile(_c, _pad & "\tmp.mse")
+            wc.DownloadFile(_controleUrl, _pad & "\tmp.mse")
             FileOpen(l, _pad & "\tmp.mse", OpenMode.Input, OpenAccess.Read)
             v = LineInput(l)
             ' Compared part by part as numbers, so 10.0 is newer than 9.0. A suffix such as "+abc"
             ' after the numbers is left out.
-            nieuwer = New Version(Text.RegularExpressions.Regex.Match(_hv, "^[\d.]+").Value) < New Version(Text.RegularExpressions.Regex.Match(v, "^[\d.]+").Value)
+            nieuwer = New Version(Text.RegularExpressions.Regex.Match(_huidigeVersie, "^[\d.]+").Value) < New Version(Text.RegularExpressions.Regex.Match(v, "^[\d.]+").Value)
         Catch
             ' Without a version from the update server there is nothing to report.
             Exit Sub
@@ -90,7 +90,7 @@ Public Class clsUpdate
 
         If nieuwer Then
             RaiseEvent NieuweVersie(Me, New NieuweVersieEventArgs(v))
-        ElseIf Not _ops Then
+        ElseIf Not _opstart Then
             RaiseEvent GeenNieuweVersie(Me, New EventArgs)
         End If
     End Sub

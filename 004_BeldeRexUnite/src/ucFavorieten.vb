@@ -33,9 +33,8 @@ Partial Public Class ucFavorieten
             ReDim Preserve naam(i)
             ReDim Preserve url(i)
 
-            Dim data As String() = New String(1) {}
             ' Each line is "name;address". The address is the last field, so a name may hold ";".
-            data = Split(LineInput(1), ";")
+            Dim data As String() = Split(LineInput(1), ";")
 
             naam(i) = String.Join(";", data, 0, UBound(data))
             url(i) = data(UBound(data))
@@ -238,9 +237,7 @@ Partial Public Class ucFavorieten
 
     Private Sub mnNieuwe_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnNieuwe.Click
         If FrmFT.Weergeven(host.titel, host.url, Me, False, False) = Windows.Forms.DialogResult.OK Then
-            Dim _titel As String = FrmFT.Titel
-            Dim _url As String = FrmFT.URL
-            Toevoegen(_titel, _url)
+            Toevoegen(FrmFT.Titel, FrmFT.URL)
         End If
     End Sub
 
