@@ -122,10 +122,9 @@ Public Class CLSTaal
                 teller = teller + 1
                 ReDim Preserve namen(teller)
                 ReDim Preserve teksten(teller)
-                Dim delen(1) As String
                 ' Every line needs at least one ';', otherwise delen(1) throws; text after a second
                 ' ';' is dropped: "Titel;Hallo;x" gives "titel" and "Hallo".
-                delen = Split(LineInput(1), ";")
+                Dim delen() As String = Split(LineInput(1), ";")
                 namen(teller) = LCase(delen(0))
                 teksten(teller) = delen(1)
             Loop
