@@ -11,7 +11,7 @@ Public Class OpstartEngine
         Systeem.tbest = "talen\" & Systeem.taal & ".csv"
         ' A missing language file falls back to Nederlands, so a language object always exists
         ' before any message is shown.
-        If System.IO.File.Exists(Systeem.tbest) Then
+        If System.IO.File.Exists(AppPad() & "\" & Systeem.tbest) Then
             Systeem.tl = New BeldeRex.Taal.CLSTaal(Systeem.tbest, AppPad)
         Else
             Systeem.taal = "Nederlands"

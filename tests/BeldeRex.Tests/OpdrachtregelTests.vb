@@ -22,6 +22,14 @@ Public Class OpdrachtregelTests
     End Sub
 
     <Fact>
+    Sub OpgeslagenTaalBijDeVolgendeStart()
+        Using p As New Proces({"about:blank", "True", "False", "False", "English", "0", "0", "True", "False"})
+            p.Start("")
+            p.WachtOpVenster("BeldeRex Unite.RENVOBEX - Untitled")
+        End Using
+    End Sub
+
+    <Fact>
     Sub InstallerenEnVerwijderenZonderVenster()
         Using p As New Proces()
             Assert.True(p.Start("/instal English").WaitForExit(30000))

@@ -16,11 +16,9 @@ Class Proces
     ''' lite holds the lines of ixritra.cfg (portable mode), or Nothing.
     ''' </summary>
     Sub New(Optional ByVal lite As String() = Nothing)
-        For Each bestand As String In Directory.GetFiles(Environment.CurrentDirectory, "*", SearchOption.AllDirectories)
-            Dim doel As String = Path.Combine(Map, bestand.Substring(Environment.CurrentDirectory.Length + 1))
-            Directory.CreateDirectory(Path.GetDirectoryName(doel))
-            File.Copy(bestand, doel, True)
-        Next
+        ' cp, because under MONO_IOMAP File.Copy would put talen\ into the folder Talen\ that is
+        ' also there, and leave talen\ empty.
+        Process.Start("cp", "-R " & Environment.CurrentDirectory & "/. " & Map).WaitForExit()
         If lite IsNot Nothing Then File.WriteAllLines(Path.Combine(Map, "ixritra.cfg"), lite)
     End Sub
 
