@@ -99,6 +99,8 @@ Public Class ControlsTests
         AddHandler b.PadVeranderd, Sub(p) paden.Add(p)
         AddHandler b.ActiveerBestand, Sub(f) bestanden.Add(f)
         b.openmap(map)
+        ' Activating with nothing selected leaves the list as it was.
+        b.ActiveerGeselecteerd()
         Assert.Equal({map}, paden)
         Dim namen = (From i As ListViewItem In lv.Items Select i.Text).ToArray()
         Assert.Equal({"..", "sub", "a.txt", "b.txt"}, namen.Take(2).Concat(namen.Skip(2).OrderBy(Function(n) n)))

@@ -375,7 +375,7 @@ Namespace Controls
         End Sub
 
         Private Sub lv_ItemActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles lv.ItemActivate
-            If lv.SelectedItems(0).Index = -1 Then
+            If lv.SelectedItems.Count = 0 Then
             ElseIf lv.SelectedItems(0).Text = ".." Then
                 omhoog()
             Else
@@ -406,8 +406,8 @@ Namespace Controls
         End Sub
 
         Public Sub ActiveerGeselecteerd()
-            ' Handles the current selection as if the user had activated it, so a selection is
-            ' required.
+            ' Handles the current selection as if the user had activated it; with no selection it
+            ' does nothing.
             lv_ItemActivate(New Object, New EventArgs)
         End Sub
 
